@@ -3,15 +3,15 @@ Imports System.IO
 Public Class Form1
     Dim dave As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
     Dim sfile As String = Path.GetTempFileName
-    Dim tfile As String = "files\csprco.txt"
+    Dim tfile As String = "files/csprco.txt"
     ''' <summary>
     ''' FileCompare also compares lengths, so this file must be exactly four bytes long for any
     ''' header test to match.
     ''' </summary>
-    Dim check As String = "files\1234.txt"
-    Dim start As String = "files\sfile.bin"
-    Dim parta As String = ("files\parta.exe")
-    Dim partb As String = ("files\partb.exe")
+    Dim check As String = "files/1234.txt"
+    Dim start As String = "files/sfile.bin"
+    Dim parta As String = ("files/parta.exe")
+    Dim partb As String = ("files/partb.exe")
     Dim bytes As Byte() = New Byte(10) {}
 
 
@@ -117,25 +117,25 @@ Public Class Form1
         opOne = IO.Path.GetExtension(fileName)
         ' The test is case-sensitive, so ".VAG" and every other extension go to the WAV branch.
         If opOne = ".vag" Then
-            CreateDirectory("C:\try")
+            CreateDirectory("/try")
             Dim Proc As New Process
             Try
                 If fileName IsNot Nothing Then
-                    IO.File.Copy(fileName, "c:\try\1.vag", True)
-                    IO.File.Copy(parta, "c:\try\parta.exe", True)
-                    IO.File.Copy(partb, "c:\try\partb.exe", True)
+                    IO.File.Copy(fileName, "/try/1.vag", True)
+                    IO.File.Copy(parta, "/try/parta.exe", True)
+                    IO.File.Copy(partb, "/try/partb.exe", True)
                 End If
                 ' Substring drops the last three characters, so this assumes a three-letter
                 ' extension: "a.vag" becomes "a.wav".
                 If IO.File.Exists(fileName.Substring(0, fileName.Length - 3) & "wav") Then
                     MessageBox.Show("The wav file of this name already exists.please rename or something")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
                 End If
                 ' The converters are copied into c:\try and the working directory moved there.
                 ' This lets "parta", "partb", "1.vag" and "1.pcm" resolve there, and their output
                 ' lands there.
-                ChDir("c:\try\")
+                ChDir("/try/")
                 Proc.StartInfo.UseShellExecute = False
                 Proc.StartInfo.CreateNoWindow = True
                 Proc.StartInfo.FileName = ("parta")
@@ -159,15 +159,15 @@ Public Class Form1
                     Proc.Kill()
                 End If
                 Proc.Close()
-                If IO.File.Exists("c:\try\1.wav") Then
-                    IO.File.Copy("c:\try\1.wav", fileName.Substring(0, fileName.Length - 3) & "wav")
+                If IO.File.Exists("/try/1.wav") Then
+                    IO.File.Copy("/try/1.wav", fileName.Substring(0, fileName.Length - 3) & "wav")
                 Else
                     MessageBox.Show("Try and drag it in again or im Sorry i can't convert this file")
                 End If
                 ' Must come before DeleteDirectory. Windows will not delete the process's current
                 ' directory, and the relative "files\..." paths need the application folder.
                 ChDir(My.Application.Info.DirectoryPath)
-                DeleteDirectory("C:\try")
+                DeleteDirectory("/try")
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             Finally
@@ -175,7 +175,7 @@ Public Class Form1
             End Try
         Else
 
-            CreateDirectory("C:\try")
+            CreateDirectory("/try")
             Dim part1 As New Process
             Dim part2 As New Process
             Try
@@ -183,7 +183,7 @@ Public Class Form1
                 ' OpenOrCreate does not truncate. This works only because every pass writes
                 ' exactly four bytes from position zero; writing fewer would leave old bytes at
                 ' the end.
-                Dim output As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                Dim output As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 Dim br As New BinaryReader(fs)
                 Dim bw As New BinaryWriter(output)
                 Dim bytes() As Byte = New Byte(4) {}
@@ -201,13 +201,13 @@ Public Class Form1
                 output.Close()
                 ' Four bytes from offset 52 are copied out and compared with the check file. A
                 ' match rejects the file as ATRAC3 before anything is converted.
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
                 End If
                 fs = New FileStream(fileName, FileMode.Open, FileAccess.Read)
-                output = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                output = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 br = New BinaryReader(fs)
                 bw = New BinaryWriter(output)
                 Dim buffer() As Byte = New Byte(4) {}
@@ -223,10 +223,10 @@ Public Class Form1
                 output.Close()
                 ' A match at offset 36 leaves 123.bin unchanged, so the test below passes.
                 ' Otherwise the bytes at offset 50 overwrite it and decide instead.
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
                 Else
                     fs = New FileStream(fileName, FileMode.Open, FileAccess.Read)
-                    output = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    output = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     br = New BinaryReader(fs)
                     bw = New BinaryWriter(output)
                     Dim buffer2() As Byte = New Byte(4) {}
@@ -242,15 +242,15 @@ Public Class Form1
                     output.Close()
                 End If
                 ' Holds the offset 36 result, or the offset 50 result when 36 did not match.
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
                     Try
                         If fileName IsNot Nothing Then
-                            IO.File.Copy(fileName, "c:\try\1.wav", True)
+                            IO.File.Copy(fileName, "/try/1.wav", True)
                         End If
                         part1.StartInfo.UseShellExecute = False
                         part1.StartInfo.CreateNoWindow = True
-                        part1.StartInfo.FileName = ("files\part1")
-                        part1.StartInfo.Arguments = ("c:\try\1.wav")
+                        part1.StartInfo.FileName = ("files/part1.exe")
+                        part1.StartInfo.Arguments = ("/try/1.wav")
                         part1.Start()
                         part1.WaitForExit(1000)
                         If Not part1.HasExited Then
@@ -260,10 +260,10 @@ Public Class Form1
 
                         part2.StartInfo.UseShellExecute = False
                         part2.StartInfo.CreateNoWindow = True
-                        part2.StartInfo.FileName = ("files\part2")
+                        part2.StartInfo.FileName = ("files/part2.exe")
                         ' part2 runs on 1_L.WAV, then on 1.wav. Each step gets one second before
                         ' being killed.
-                        part2.StartInfo.Arguments = ("c:\try\1_L.WAV")
+                        part2.StartInfo.Arguments = ("/try/1_L.WAV")
                         part2.Start()
                         part2.WaitForExit(1000)
                         If Not part2.HasExited Then
@@ -273,8 +273,8 @@ Public Class Form1
 
                         part2.StartInfo.UseShellExecute = False
                         part2.StartInfo.CreateNoWindow = True
-                        part2.StartInfo.FileName = ("files\part2")
-                        part2.StartInfo.Arguments = ("c:\try\1.wav")
+                        part2.StartInfo.FileName = ("files/part2.exe")
+                        part2.StartInfo.Arguments = ("/try/1.wav")
                         part2.Start()
                         part2.WaitForExit(1000)
                         If Not part2.HasExited Then
@@ -284,10 +284,10 @@ Public Class Form1
                         ' 1_L.vag is used in preference to 1.vag when both exist. File.Copy
                         ' without overwrite throws if the target .vag exists, and the outer Catch
                         ' shows the message.
-                        If IO.File.Exists("c:\try\1_L.vag") Then
-                            IO.File.Copy("c:\try\1_L.vag", fileName.Substring(0, fileName.Length - 3) & "vag")
-                        Else : If IO.File.Exists("c:\try\1.vag") Then
-                                IO.File.Copy("c:\try\1.vag", fileName.Substring(0, fileName.Length - 3) & "vag")
+                        If IO.File.Exists("/try/1_L.vag") Then
+                            IO.File.Copy("/try/1_L.vag", fileName.Substring(0, fileName.Length - 3) & "vag")
+                        Else : If IO.File.Exists("/try/1.vag") Then
+                                IO.File.Copy("/try/1.vag", fileName.Substring(0, fileName.Length - 3) & "vag")
                             Else
                                 MessageBox.Show("Sorry i can't convert this file,please change the Attributes then try again")
                             End If
@@ -298,7 +298,7 @@ Public Class Form1
                 Else
                     MessageBox.Show("This is not a valid wav file")
                 End If
-                DeleteDirectory("C:\try")
+                DeleteDirectory("/try")
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             Finally
@@ -313,7 +313,7 @@ Public Class Form1
         Try
             Dim systeminfo As New ProcessStartInfo
             systeminfo.UseShellExecute = True
-            systeminfo.FileName = "files\readme.htm"
+            systeminfo.FileName = "files/readme.htm"
             Process.Start(systeminfo)
 
         Catch ex As Exception

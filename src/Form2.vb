@@ -8,7 +8,7 @@ Public Class Form2
     ''' folder except while a worker has changed into c:\try1. For any match, the file must be
     ''' exactly four bytes long, because FileCompare first requires equal lengths.
     ''' </summary>
-    Dim check As String = "files\1234.txt"
+    Dim check As String = "files/1234.txt"
     ''' <summary>
     ''' This is one field shared by all eight workers. It keeps the last firmware template chosen,
     ''' so a later run with no radio button checked reuses that template instead of stopping.
@@ -142,7 +142,7 @@ Public Class Form2
 
         ' C:\try is created before the dialog opens, so it stays in place even when the user
         ' cancels.
-        CreateDirectory("C:\try")
+        CreateDirectory("/try")
 
         '    'find the file to add
         If theDialog.ShowDialog() = DialogResult.OK Then
@@ -161,7 +161,7 @@ Public Class Form2
 
                     ' This copy does not overwrite. A leftover c:\try\1.vag makes it throw into
                     ' the Catch below, and no worker starts.
-                    System.IO.File.Copy(theDialog.FileName, "c:\try\1.vag")
+                    System.IO.File.Copy(theDialog.FileName, "/try/1.vag")
                     ' The form is hidden while the worker runs, so this button cannot be pressed
                     ' again before RunWorkerCompleted shows the form. RunWorkerAsync throws if the
                     ' worker is still busy.
@@ -175,7 +175,7 @@ Public Class Form2
                 ' OpenOrCreate does not truncate. Every check writes exactly four bytes from
                 ' position 0, so after each write 123.bin holds only the latest four bytes and
                 ' FileCompare sees nothing older.
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 ' The array has five slots (0 To 4). Only slots 0 to 3 are read into and written
@@ -201,17 +201,17 @@ Public Class Form2
 
                 ' The first check rejects the clip. Matching bytes at offset 52 end the handler
                 ' before any copy is made or any worker is started.
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
                     ' Removing C:\try here means the next pick starts without an old 123.bin or
                     ' clip.
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
 
                 End If
                 SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 Dim byteread2(4) As Byte
@@ -236,11 +236,11 @@ Public Class Form2
                 ' The empty Then branch is deliberate. When the bytes at offset 36 match, offset
                 ' 50 is not read and 123.bin keeps the offset-36 bytes, so the test below matches
                 ' again and the clip is accepted.
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                 Else 'open the selected file
                     SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                    CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     bread = New BinaryReader(SourceFile)
                     bwrite = New BinaryWriter(CHECKfile)
                     Dim byteread3(4) As Byte
@@ -266,7 +266,7 @@ Public Class Form2
                 ' This is the accept test. It compares either the offset-36 bytes (when they
                 ' matched above) or the offset-50 bytes. Only on a match is the clip copied to
                 ' c:\try\1.wav.
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
                     Dim ab As FileStream
                     Dim reader As BinaryReader
                     Dim writer As BinaryWriter
@@ -274,7 +274,7 @@ Public Class Form2
                         SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
                         ' The fixed name c:\try\1.wav is the path the worker passes to part1 and
                         ' part2.
-                        ab = New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                        ab = New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                         reader = New BinaryReader(SourceFile)
                         writer = New BinaryWriter(ab)
 
@@ -358,8 +358,8 @@ Public Class Form2
         rcoprocess.StartInfo.CreateNoWindow = True
         ' With UseShellExecute False, this relative name resolves against the current directory.
         ' That must be the application folder, which is why the ChDir below is undone afterwards.
-        rcoprocess.StartInfo.FileName = "files\part1"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part1.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         ' Each tool gets at most 1000 ms and is killed if still running. The four runs together
         ' wait at most about 4 seconds.
@@ -372,10 +372,10 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
         ' part2 runs on 1_L.WAV first and then on 1.wav. The copy below prefers 1_L.vag over
         ' 1.vag.
-        rcoprocess.StartInfo.Arguments = ("c:\try\1_L.WAV")
+        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -386,8 +386,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -398,33 +398,33 @@ Public Class Form2
 
         ' c:\try1 holds the rco being built. It outlives each run and is removed only by the Close
         ' button.
-        Me.CreateDirectory("C:\try1")
+        Me.CreateDirectory("/try1")
 
         ' For a VAG pick there is no 1.wav, so unless 1_L.vag exists the picked clip itself
         ' (1.vag) is used. This copy is outside the Try, so if neither file exists the exception
         ' goes to RunWorkerCompleted, which only closes Form5 and shows this form.
-        If System.IO.File.Exists("c:\try\1_L.vag") Then
+        If System.IO.File.Exists("/try/1_L.vag") Then
             ' The file name without .vag must match the last argument passed to rcotool below.
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_cursor.vag")
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_cursor.vag")
         Else
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_cursor.vag")
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_cursor.vag")
         End If
 
         Try
             ' This copy does not overwrite. The delete at the end of each run keeps it from
             ' colliding next time.
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe")
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe")
             ' system_plugin.rco is copied from the template only when c:\try1 has none yet, so
             ' every sound written after that goes into the same file. The firmware choice
             ' therefore counts only for the first sound after c:\try1 is removed by Close;
             ' changing the radio button later does not change the template.
-            If Not System.IO.File.Exists("c:\try1\system_plugin.rco") Then
-                System.IO.File.Copy(tfile, "c:\try1\system_plugin.rco")
+            If Not System.IO.File.Exists("/try1/system_plugin.rco") Then
+                System.IO.File.Copy(tfile, "/try1/system_plugin.rco")
             End If
 
             ' rcotool, system_plugin.rco and snd_cursor.vag are all named without a folder, so the
             ' working directory must be c:\try1 while rcotool runs.
-            ChDir("c:\try1\")
+            ChDir("/try1/")
 
             rcoprocess.StartInfo.UseShellExecute = False
             rcoprocess.StartInfo.CreateNoWindow = True
@@ -444,14 +444,14 @@ Public Class Form2
 
             ' Removing C:\try clears 1.wav, 1.vag and 123.bin, so the next sound starts from an
             ' empty staging folder.
-            DeleteDirectory("C:\try")
+            DeleteDirectory("/try")
             ' Deleting the staged vag and the copied rcotool leaves only system_plugin.rco in
             ' c:\try1, so the non-overwriting copies above work on the next run.
-            If System.IO.File.Exists("c:\try1\snd_cursor.vag") Then
-                System.IO.File.Delete("c:\try1\snd_cursor.vag")
+            If System.IO.File.Exists("/try1/snd_cursor.vag") Then
+                System.IO.File.Delete("/try1/snd_cursor.vag")
             End If
-            If System.IO.File.Exists("c:\try1\rcotool.exe") Then
-                System.IO.File.Delete("c:\try1\rcotool.exe")
+            If System.IO.File.Exists("/try1/rcotool.exe") Then
+                System.IO.File.Delete("/try1/rcotool.exe")
             End If
         Catch ex As Exception
             ' Errors inside the Try are shown here, and RunWorkerCompleted still shows the form
@@ -480,7 +480,7 @@ Public Class Form2
         theDialog.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         theDialog.RestoreDirectory = True
 
-        CreateDirectory("C:\try")
+        CreateDirectory("/try")
 
         '    'find the file to add
         If theDialog.ShowDialog() = DialogResult.OK Then
@@ -495,7 +495,7 @@ Public Class Form2
 
                 If (extension = ".vag") Then
 
-                    System.IO.File.Copy(theDialog.FileName, "c:\try\1.vag")
+                    System.IO.File.Copy(theDialog.FileName, "/try/1.vag")
                     BackgroundWorker2.RunWorkerAsync()
                     Form5.Show()
                     Me.Hide()
@@ -503,7 +503,7 @@ Public Class Form2
                 End If
 
                 SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 Dim byteread(4) As Byte
@@ -523,15 +523,15 @@ Public Class Form2
                 SourceFile.Close()
                 CHECKfile.Close()
 
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
 
                 End If
                 SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 Dim byteread2(4) As Byte
@@ -551,11 +551,11 @@ Public Class Form2
                 SourceFile.Close()
                 CHECKfile.Close()
 
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                 Else 'open the selected file
                     SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                    CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     bread = New BinaryReader(SourceFile)
                     bwrite = New BinaryWriter(CHECKfile)
                     Dim byteread3(4) As Byte
@@ -575,13 +575,13 @@ Public Class Form2
                     SourceFile.Close()
                     CHECKfile.Close()
                 End If
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
                     Dim ab As FileStream
                     Dim reader As BinaryReader
                     Dim writer As BinaryWriter
                     Try
                         SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                        ab = New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                        ab = New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                         reader = New BinaryReader(SourceFile)
                         writer = New BinaryWriter(ab)
 
@@ -649,8 +649,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part1"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part1.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -660,8 +660,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1_L.WAV")
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -672,8 +672,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -682,21 +682,21 @@ Public Class Form2
         rcoprocess.Close()
 
 
-        Me.CreateDirectory("C:\try1")
+        Me.CreateDirectory("/try1")
 
-        If System.IO.File.Exists("c:\try\1_L.vag") Then
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_decide.vag")
+        If System.IO.File.Exists("/try/1_L.vag") Then
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_decide.vag")
         Else
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_decide.vag")
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_decide.vag")
         End If
 
         Try
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe")
-            If Not System.IO.File.Exists("c:\try1\system_plugin.rco") Then
-                System.IO.File.Copy(tfile, "c:\try1\system_plugin.rco")
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe")
+            If Not System.IO.File.Exists("/try1/system_plugin.rco") Then
+                System.IO.File.Copy(tfile, "/try1/system_plugin.rco")
             End If
 
-            ChDir("c:\try1\")
+            ChDir("/try1/")
 
             rcoprocess.StartInfo.UseShellExecute = False
             rcoprocess.StartInfo.CreateNoWindow = True
@@ -710,12 +710,12 @@ Public Class Form2
             rcoprocess.Close()
             ChDir(My.Application.Info.DirectoryPath)
 
-            DeleteDirectory("C:\try")
-            If System.IO.File.Exists("c:\try1\snd_decide.vag") Then
-                System.IO.File.Delete("c:\try1\snd_decide.vag")
+            DeleteDirectory("/try")
+            If System.IO.File.Exists("/try1/snd_decide.vag") Then
+                System.IO.File.Delete("/try1/snd_decide.vag")
             End If
-            If System.IO.File.Exists("c:\try1\rcotool.exe") Then
-                System.IO.File.Delete("c:\try1\rcotool.exe")
+            If System.IO.File.Exists("/try1/rcotool.exe") Then
+                System.IO.File.Delete("/try1/rcotool.exe")
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -738,7 +738,7 @@ Public Class Form2
         theDialog.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         theDialog.RestoreDirectory = True
 
-        CreateDirectory("C:\try")
+        CreateDirectory("/try")
 
         '    'find the file to add
         If theDialog.ShowDialog() = DialogResult.OK Then
@@ -753,7 +753,7 @@ Public Class Form2
 
                 If (extension = ".vag") Then
 
-                    System.IO.File.Copy(theDialog.FileName, "c:\try\1.vag")
+                    System.IO.File.Copy(theDialog.FileName, "/try/1.vag")
                     BackgroundWorker3.RunWorkerAsync()
                     Form5.Show()
                     Me.Hide()
@@ -761,7 +761,7 @@ Public Class Form2
                 End If
 
                 SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 Dim byteread(4) As Byte
@@ -781,15 +781,15 @@ Public Class Form2
                 SourceFile.Close()
                 CHECKfile.Close()
 
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
 
                 End If
                 SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 Dim byteread2(4) As Byte
@@ -809,11 +809,11 @@ Public Class Form2
                 SourceFile.Close()
                 CHECKfile.Close()
 
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                 Else 'open the selected file
                     SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                    CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     bread = New BinaryReader(SourceFile)
                     bwrite = New BinaryWriter(CHECKfile)
                     Dim byteread3(4) As Byte
@@ -833,13 +833,13 @@ Public Class Form2
                     SourceFile.Close()
                     CHECKfile.Close()
                 End If
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
                     Dim ab As FileStream
                     Dim reader As BinaryReader
                     Dim writer As BinaryWriter
                     Try
                         SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                        ab = New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                        ab = New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                         reader = New BinaryReader(SourceFile)
                         writer = New BinaryWriter(ab)
 
@@ -907,8 +907,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part1"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part1.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -918,8 +918,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1_L.WAV")
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -930,8 +930,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -940,21 +940,21 @@ Public Class Form2
         rcoprocess.Close()
 
 
-        Me.CreateDirectory("C:\try1")
+        Me.CreateDirectory("/try1")
 
-        If System.IO.File.Exists("c:\try\1_L.vag") Then
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_cancel.vag")
+        If System.IO.File.Exists("/try/1_L.vag") Then
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_cancel.vag")
         Else
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_cancel.vag")
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_cancel.vag")
         End If
 
         Try
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe")
-            If Not System.IO.File.Exists("c:\try1\system_plugin.rco") Then
-                System.IO.File.Copy(tfile, "c:\try1\system_plugin.rco")
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe")
+            If Not System.IO.File.Exists("/try1/system_plugin.rco") Then
+                System.IO.File.Copy(tfile, "/try1/system_plugin.rco")
             End If
 
-            ChDir("c:\try1\")
+            ChDir("/try1/")
 
             rcoprocess.StartInfo.UseShellExecute = False
             rcoprocess.StartInfo.CreateNoWindow = True
@@ -968,12 +968,12 @@ Public Class Form2
             rcoprocess.Close()
             ChDir(My.Application.Info.DirectoryPath)
 
-            DeleteDirectory("C:\try")
-            If System.IO.File.Exists("c:\try1\snd_cancel.vag") Then
-                System.IO.File.Delete("c:\try1\snd_cancel.vag")
+            DeleteDirectory("/try")
+            If System.IO.File.Exists("/try1/snd_cancel.vag") Then
+                System.IO.File.Delete("/try1/snd_cancel.vag")
             End If
-            If System.IO.File.Exists("c:\try1\rcotool.exe") Then
-                System.IO.File.Delete("c:\try1\rcotool.exe")
+            If System.IO.File.Exists("/try1/rcotool.exe") Then
+                System.IO.File.Delete("/try1/rcotool.exe")
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -996,7 +996,7 @@ Public Class Form2
         theDialog.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         theDialog.RestoreDirectory = True
 
-        CreateDirectory("C:\try")
+        CreateDirectory("/try")
 
         '    'find the file to add
         If theDialog.ShowDialog() = DialogResult.OK Then
@@ -1011,7 +1011,7 @@ Public Class Form2
 
                 If (extension = ".vag") Then
 
-                    System.IO.File.Copy(theDialog.FileName, "c:\try\1.vag")
+                    System.IO.File.Copy(theDialog.FileName, "/try/1.vag")
                     BackgroundWorker4.RunWorkerAsync()
                     Form5.Show()
                     Me.Hide()
@@ -1019,7 +1019,7 @@ Public Class Form2
                 End If
 
                 SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 Dim byteread(4) As Byte
@@ -1039,15 +1039,15 @@ Public Class Form2
                 SourceFile.Close()
                 CHECKfile.Close()
 
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
 
                 End If
                 SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 Dim byteread2(4) As Byte
@@ -1067,11 +1067,11 @@ Public Class Form2
                 SourceFile.Close()
                 CHECKfile.Close()
 
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                 Else 'open the selected file
                     SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                    CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     bread = New BinaryReader(SourceFile)
                     bwrite = New BinaryWriter(CHECKfile)
                     Dim byteread3(4) As Byte
@@ -1091,13 +1091,13 @@ Public Class Form2
                     SourceFile.Close()
                     CHECKfile.Close()
                 End If
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
                     Dim ab As FileStream
                     Dim reader As BinaryReader
                     Dim writer As BinaryWriter
                     Try
                         SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                        ab = New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                        ab = New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                         reader = New BinaryReader(SourceFile)
                         writer = New BinaryWriter(ab)
 
@@ -1166,8 +1166,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part1"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part1.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1177,8 +1177,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1_L.WAV")
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1189,8 +1189,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1199,22 +1199,22 @@ Public Class Form2
         rcoprocess.Close()
 
 
-        Me.CreateDirectory("C:\try1")
+        Me.CreateDirectory("/try1")
 
-        If System.IO.File.Exists("c:\try\1_L.vag") Then
+        If System.IO.File.Exists("/try/1_L.vag") Then
             ' The name snd_category_decide must match the rcotool argument below.
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_category_decide.vag")
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_category_decide.vag")
         Else
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_category_decide.vag")
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_category_decide.vag")
         End If
 
         Try
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe")
-            If Not System.IO.File.Exists("c:\try1\system_plugin.rco") Then
-                System.IO.File.Copy(tfile, "c:\try1\system_plugin.rco")
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe")
+            If Not System.IO.File.Exists("/try1/system_plugin.rco") Then
+                System.IO.File.Copy(tfile, "/try1/system_plugin.rco")
             End If
 
-            ChDir("c:\try1\")
+            ChDir("/try1/")
 
             rcoprocess.StartInfo.UseShellExecute = False
             rcoprocess.StartInfo.CreateNoWindow = True
@@ -1228,12 +1228,12 @@ Public Class Form2
             rcoprocess.Close()
             ChDir(My.Application.Info.DirectoryPath)
 
-            DeleteDirectory("C:\try")
-            If System.IO.File.Exists("c:\try1\snd_category_decide.vag") Then
-                System.IO.File.Delete("c:\try1\snd_category_decide.vag")
+            DeleteDirectory("/try")
+            If System.IO.File.Exists("/try1/snd_category_decide.vag") Then
+                System.IO.File.Delete("/try1/snd_category_decide.vag")
             End If
-            If System.IO.File.Exists("c:\try1\rcotool.exe") Then
-                System.IO.File.Delete("c:\try1\rcotool.exe")
+            If System.IO.File.Exists("/try1/rcotool.exe") Then
+                System.IO.File.Delete("/try1/rcotool.exe")
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -1256,7 +1256,7 @@ Public Class Form2
         theDialog.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         theDialog.RestoreDirectory = True
 
-        CreateDirectory("C:\try")
+        CreateDirectory("/try")
 
         '    'find the file to add
         If theDialog.ShowDialog() = DialogResult.OK Then
@@ -1271,7 +1271,7 @@ Public Class Form2
 
                 If (extension = ".vag") Then
 
-                    System.IO.File.Copy(theDialog.FileName, "c:\try\1.vag")
+                    System.IO.File.Copy(theDialog.FileName, "/try/1.vag")
                     BackgroundWorker5.RunWorkerAsync()
                     Form5.Show()
                     Me.Hide()
@@ -1279,7 +1279,7 @@ Public Class Form2
                 End If
 
                 SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 Dim byteread(4) As Byte
@@ -1299,15 +1299,15 @@ Public Class Form2
                 SourceFile.Close()
                 CHECKfile.Close()
 
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
 
                 End If
                 SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 Dim byteread2(4) As Byte
@@ -1327,11 +1327,11 @@ Public Class Form2
                 SourceFile.Close()
                 CHECKfile.Close()
 
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                 Else 'open the selected file
                     SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                    CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     bread = New BinaryReader(SourceFile)
                     bwrite = New BinaryWriter(CHECKfile)
                     Dim byteread3(4) As Byte
@@ -1351,13 +1351,13 @@ Public Class Form2
                     SourceFile.Close()
                     CHECKfile.Close()
                 End If
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
                     Dim ab As FileStream
                     Dim reader As BinaryReader
                     Dim writer As BinaryWriter
                     Try
                         SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                        ab = New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                        ab = New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                         reader = New BinaryReader(SourceFile)
                         writer = New BinaryWriter(ab)
 
@@ -1424,8 +1424,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part1"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part1.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1435,8 +1435,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1_L.WAV")
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1447,8 +1447,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1457,21 +1457,21 @@ Public Class Form2
         rcoprocess.Close()
 
 
-        Me.CreateDirectory("C:\try1")
+        Me.CreateDirectory("/try1")
 
-        If System.IO.File.Exists("c:\try\1_L.vag") Then
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_option.vag")
+        If System.IO.File.Exists("/try/1_L.vag") Then
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_option.vag")
         Else
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_option.vag")
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_option.vag")
         End If
 
         Try
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe")
-            If Not System.IO.File.Exists("c:\try1\system_plugin.rco") Then
-                System.IO.File.Copy(tfile, "c:\try1\system_plugin.rco")
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe")
+            If Not System.IO.File.Exists("/try1/system_plugin.rco") Then
+                System.IO.File.Copy(tfile, "/try1/system_plugin.rco")
             End If
 
-            ChDir("c:\try1\")
+            ChDir("/try1/")
 
             rcoprocess.StartInfo.UseShellExecute = False
             rcoprocess.StartInfo.CreateNoWindow = True
@@ -1485,12 +1485,12 @@ Public Class Form2
             rcoprocess.Close()
             ChDir(My.Application.Info.DirectoryPath)
 
-            DeleteDirectory("C:\try")
-            If System.IO.File.Exists("c:\try1\snd_option.vag") Then
-                System.IO.File.Delete("c:\try1\snd_option.vag")
+            DeleteDirectory("/try")
+            If System.IO.File.Exists("/try1/snd_option.vag") Then
+                System.IO.File.Delete("/try1/snd_option.vag")
             End If
-            If System.IO.File.Exists("c:\try1\rcotool.exe") Then
-                System.IO.File.Delete("c:\try1\rcotool.exe")
+            If System.IO.File.Exists("/try1/rcotool.exe") Then
+                System.IO.File.Delete("/try1/rcotool.exe")
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -1513,7 +1513,7 @@ Public Class Form2
         theDialog.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         theDialog.RestoreDirectory = True
 
-        CreateDirectory("C:\try")
+        CreateDirectory("/try")
 
         '    'find the file to add
         If theDialog.ShowDialog() = DialogResult.OK Then
@@ -1528,7 +1528,7 @@ Public Class Form2
 
                 If (extension = ".vag") Then
 
-                    System.IO.File.Copy(theDialog.FileName, "c:\try\1.vag")
+                    System.IO.File.Copy(theDialog.FileName, "/try/1.vag")
                     BackgroundWorker6.RunWorkerAsync()
                     Form5.Show()
                     Me.Hide()
@@ -1536,7 +1536,7 @@ Public Class Form2
                 End If
 
                 SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 Dim byteread(4) As Byte
@@ -1556,15 +1556,15 @@ Public Class Form2
                 SourceFile.Close()
                 CHECKfile.Close()
 
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
 
                 End If
                 SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 Dim byteread2(4) As Byte
@@ -1584,11 +1584,11 @@ Public Class Form2
                 SourceFile.Close()
                 CHECKfile.Close()
 
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                 Else 'open the selected file
                     SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                    CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     bread = New BinaryReader(SourceFile)
                     bwrite = New BinaryWriter(CHECKfile)
                     Dim byteread3(4) As Byte
@@ -1608,13 +1608,13 @@ Public Class Form2
                     SourceFile.Close()
                     CHECKfile.Close()
                 End If
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
                     Dim ab As FileStream
                     Dim reader As BinaryReader
                     Dim writer As BinaryWriter
                     Try
                         SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                        ab = New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                        ab = New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                         reader = New BinaryReader(SourceFile)
                         writer = New BinaryWriter(ab)
 
@@ -1681,8 +1681,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part1"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part1.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1692,8 +1692,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1_L.WAV")
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1704,8 +1704,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1714,21 +1714,21 @@ Public Class Form2
         rcoprocess.Close()
 
 
-        Me.CreateDirectory("C:\try1")
+        Me.CreateDirectory("/try1")
 
-        If System.IO.File.Exists("c:\try\1_L.vag") Then
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_error.vag")
+        If System.IO.File.Exists("/try/1_L.vag") Then
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_error.vag")
         Else
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_error.vag")
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_error.vag")
         End If
 
         Try
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe")
-            If Not System.IO.File.Exists("c:\try1\system_plugin.rco") Then
-                System.IO.File.Copy(tfile, "c:\try1\system_plugin.rco")
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe")
+            If Not System.IO.File.Exists("/try1/system_plugin.rco") Then
+                System.IO.File.Copy(tfile, "/try1/system_plugin.rco")
             End If
 
-            ChDir("c:\try1\")
+            ChDir("/try1/")
 
             rcoprocess.StartInfo.UseShellExecute = False
             rcoprocess.StartInfo.CreateNoWindow = True
@@ -1742,12 +1742,12 @@ Public Class Form2
             rcoprocess.Close()
             ChDir(My.Application.Info.DirectoryPath)
 
-            DeleteDirectory("C:\try")
-            If System.IO.File.Exists("c:\try1\snd_error.vag") Then
-                System.IO.File.Delete("c:\try1\snd_error.vag")
+            DeleteDirectory("/try")
+            If System.IO.File.Exists("/try1/snd_error.vag") Then
+                System.IO.File.Delete("/try1/snd_error.vag")
             End If
-            If System.IO.File.Exists("c:\try1\rcotool.exe") Then
-                System.IO.File.Delete("c:\try1\rcotool.exe")
+            If System.IO.File.Exists("/try1/rcotool.exe") Then
+                System.IO.File.Delete("/try1/rcotool.exe")
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -1770,7 +1770,7 @@ Public Class Form2
         theDialog.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         theDialog.RestoreDirectory = True
 
-        CreateDirectory("C:\try")
+        CreateDirectory("/try")
 
         '    'find the file to add
         If theDialog.ShowDialog() = DialogResult.OK Then
@@ -1785,7 +1785,7 @@ Public Class Form2
 
                 If (extension = ".vag") Then
 
-                    System.IO.File.Copy(theDialog.FileName, "c:\try\1.vag")
+                    System.IO.File.Copy(theDialog.FileName, "/try/1.vag")
                     BackgroundWorker7.RunWorkerAsync()
                     Form5.Show()
                     Me.Hide()
@@ -1793,7 +1793,7 @@ Public Class Form2
                 End If
 
                 SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 Dim byteread(4) As Byte
@@ -1813,15 +1813,15 @@ Public Class Form2
                 SourceFile.Close()
                 CHECKfile.Close()
 
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
 
                 End If
                 SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 Dim byteread2(4) As Byte
@@ -1841,11 +1841,11 @@ Public Class Form2
                 SourceFile.Close()
                 CHECKfile.Close()
 
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                 Else 'open the selected file
                     SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                    CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     bread = New BinaryReader(SourceFile)
                     bwrite = New BinaryWriter(CHECKfile)
                     Dim byteread3(4) As Byte
@@ -1865,13 +1865,13 @@ Public Class Form2
                     SourceFile.Close()
                     CHECKfile.Close()
                 End If
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
                     Dim ab As FileStream
                     Dim reader As BinaryReader
                     Dim writer As BinaryWriter
                     Try
                         SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                        ab = New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                        ab = New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                         reader = New BinaryReader(SourceFile)
                         writer = New BinaryWriter(ab)
 
@@ -1939,8 +1939,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part1"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part1.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1950,8 +1950,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1_L.WAV")
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1962,8 +1962,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1972,21 +1972,21 @@ Public Class Form2
         rcoprocess.Close()
 
 
-        Me.CreateDirectory("C:\try1")
+        Me.CreateDirectory("/try1")
 
-        If System.IO.File.Exists("c:\try\1_L.vag") Then
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_system_ok.vag")
+        If System.IO.File.Exists("/try/1_L.vag") Then
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_system_ok.vag")
         Else
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_system_ok.vag")
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_system_ok.vag")
         End If
 
         Try
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe")
-            If Not System.IO.File.Exists("c:\try1\system_plugin.rco") Then
-                System.IO.File.Copy(tfile, "c:\try1\system_plugin.rco")
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe")
+            If Not System.IO.File.Exists("/try1/system_plugin.rco") Then
+                System.IO.File.Copy(tfile, "/try1/system_plugin.rco")
             End If
 
-            ChDir("c:\try1\")
+            ChDir("/try1/")
 
             rcoprocess.StartInfo.UseShellExecute = False
             rcoprocess.StartInfo.CreateNoWindow = True
@@ -2000,12 +2000,12 @@ Public Class Form2
             rcoprocess.Close()
             ChDir(My.Application.Info.DirectoryPath)
 
-            DeleteDirectory("C:\try")
-            If System.IO.File.Exists("c:\try1\snd_system_ok.vag") Then
-                System.IO.File.Delete("c:\try1\snd_system_ok.vag")
+            DeleteDirectory("/try")
+            If System.IO.File.Exists("/try1/snd_system_ok.vag") Then
+                System.IO.File.Delete("/try1/snd_system_ok.vag")
             End If
-            If System.IO.File.Exists("c:\try1\rcotool.exe") Then
-                System.IO.File.Delete("c:\try1\rcotool.exe")
+            If System.IO.File.Exists("/try1/rcotool.exe") Then
+                System.IO.File.Delete("/try1/rcotool.exe")
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -2028,7 +2028,7 @@ Public Class Form2
         theDialog.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         theDialog.RestoreDirectory = True
 
-        CreateDirectory("C:\try")
+        CreateDirectory("/try")
 
         '    'find the file to add
         If theDialog.ShowDialog() = DialogResult.OK Then
@@ -2043,7 +2043,7 @@ Public Class Form2
 
                 If (extension = ".vag") Then
 
-                    System.IO.File.Copy(theDialog.FileName, "c:\try\1.vag")
+                    System.IO.File.Copy(theDialog.FileName, "/try/1.vag")
                     BackgroundWorker8.RunWorkerAsync()
                     Form5.Show()
                     Me.Hide()
@@ -2051,7 +2051,7 @@ Public Class Form2
                 End If
 
                 SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 Dim byteread(4) As Byte
@@ -2071,15 +2071,15 @@ Public Class Form2
                 SourceFile.Close()
                 CHECKfile.Close()
 
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
 
                 End If
                 SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 bread = New BinaryReader(SourceFile)
                 bwrite = New BinaryWriter(CHECKfile)
                 Dim byteread2(4) As Byte
@@ -2099,11 +2099,11 @@ Public Class Form2
                 SourceFile.Close()
                 CHECKfile.Close()
 
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
 
                 Else 'open the selected file
                     SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                    CHECKfile = New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    CHECKfile = New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     bread = New BinaryReader(SourceFile)
                     bwrite = New BinaryWriter(CHECKfile)
                     Dim byteread3(4) As Byte
@@ -2123,13 +2123,13 @@ Public Class Form2
                     SourceFile.Close()
                     CHECKfile.Close()
                 End If
-                If FileCompare("C:\try\123.bin", check) Then
+                If FileCompare("/try/123.bin", check) Then
                     Dim ab As FileStream
                     Dim reader As BinaryReader
                     Dim writer As BinaryWriter
                     Try
                         SourceFile = New FileStream(theDialog.FileName, FileMode.Open, FileAccess.Read)
-                        ab = New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                        ab = New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                         reader = New BinaryReader(SourceFile)
                         writer = New BinaryWriter(ab)
 
@@ -2197,8 +2197,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part1"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part1.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -2208,8 +2208,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1_L.WAV")
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -2220,8 +2220,8 @@ Public Class Form2
 
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
-        rcoprocess.StartInfo.FileName = "files\part2"
-        rcoprocess.StartInfo.Arguments = ("c:\try\1.wav")
+        rcoprocess.StartInfo.FileName = "files/part2.exe"
+        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -2230,21 +2230,21 @@ Public Class Form2
         rcoprocess.Close()
 
 
-        Me.CreateDirectory("C:\try1")
+        Me.CreateDirectory("/try1")
 
-        If System.IO.File.Exists("c:\try\1_L.vag") Then
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_system_ng.vag")
+        If System.IO.File.Exists("/try/1_L.vag") Then
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_system_ng.vag")
         Else
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_system_ng.vag")
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_system_ng.vag")
         End If
 
         Try
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe")
-            If Not System.IO.File.Exists("c:\try1\system_plugin.rco") Then
-                System.IO.File.Copy(tfile, "c:\try1\system_plugin.rco")
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe")
+            If Not System.IO.File.Exists("/try1/system_plugin.rco") Then
+                System.IO.File.Copy(tfile, "/try1/system_plugin.rco")
             End If
 
-            ChDir("c:\try1\")
+            ChDir("/try1/")
 
             rcoprocess.StartInfo.UseShellExecute = False
             rcoprocess.StartInfo.CreateNoWindow = True
@@ -2258,12 +2258,12 @@ Public Class Form2
             rcoprocess.Close()
             ChDir(My.Application.Info.DirectoryPath)
 
-            DeleteDirectory("C:\try")
-            If System.IO.File.Exists("c:\try1\snd_system_ng.vag") Then
-                System.IO.File.Delete("c:\try1\snd_system_ng.vag")
+            DeleteDirectory("/try")
+            If System.IO.File.Exists("/try1/snd_system_ng.vag") Then
+                System.IO.File.Delete("/try1/snd_system_ng.vag")
             End If
-            If System.IO.File.Exists("c:\try1\rcotool.exe") Then
-                System.IO.File.Delete("c:\try1\rcotool.exe")
+            If System.IO.File.Exists("/try1/rcotool.exe") Then
+                System.IO.File.Delete("/try1/rcotool.exe")
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -2283,10 +2283,10 @@ Public Class Form2
     ''' </summary>
     Private Sub Button10_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
 
-        DeleteDirectory("C:\try")
+        DeleteDirectory("/try")
         ' Removing C:\try1 throws away the rco built up so far. The next sound write starts again
         ' from the template of whichever firmware is selected then.
-        DeleteDirectory("C:\try1")
+        DeleteDirectory("/try1")
         Me.Close()
         Form1.Show()
     End Sub
@@ -2306,11 +2306,11 @@ Public Class Form2
             Try '           'save file
                 ' The file exists only after at least one sound write since c:\try1 was last
                 ' removed.
-                If System.IO.File.Exists("c:\try1\system_plugin.rco") Then
+                If System.IO.File.Exists("/try1/system_plugin.rco") Then
 
                     ' Overwrite is on, so saving over an earlier export replaces it without an
                     ' error.
-                    System.IO.File.Copy("c:\try1\system_plugin.rco", theDialog3.FileName, True)
+                    System.IO.File.Copy("/try1/system_plugin.rco", theDialog3.FileName, True)
 
                 Else
 
@@ -2319,7 +2319,7 @@ Public Class Form2
                 End If
                 ' Only C:\try is removed here. C:\try1 and its system_plugin.rco stay, so more
                 ' sounds can be added to the same file and saved again.
-                DeleteDirectory("C:\try")
+                DeleteDirectory("/try")
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             End Try

@@ -10,9 +10,9 @@ Public Class Form3
     ''' name.
     ''' </summary>
     Dim sfile As String = System.IO.Path.GetTempFileName
-    Dim tfile As String = "files\csprco.txt"
-    Dim check As String = "files\1234.txt"
-    Dim start As String = "files\sfile.bin"
+    Dim tfile As String = "files/csprco.txt"
+    Dim check As String = "files/1234.txt"
+    Dim start As String = "files/sfile.bin"
 
     ''' <summary>
     ''' In Visual Basic the bound is the last index, so this array holds 11 bytes, indexes 0 to 10.
@@ -118,7 +118,7 @@ Public Class Form3
         ' This removes the working copy of the resource file, rcotool.exe and the .vag files left
         ' in C:\test. The Extracted Vags folder on the desktop is kept. A failed delete only shows
         ' in the return value, which is ignored here.
-        DeleteDirectory("C:\test")
+        DeleteDirectory("/test")
         Me.Close()
         Form1.Show()
 
@@ -138,7 +138,7 @@ Public Class Form3
         openFD.Filter = "Rco files (*.rco)|*rco"
         openFD.RestoreDirectory = True
         ' The folder is created before the dialog opens, so it exists even if the user cancels.
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
 
         If openFD.ShowDialog = Windows.Forms.DialogResult.OK Then
             Try
@@ -147,7 +147,7 @@ Public Class Form3
                     ' The copy always gets this fixed name whatever file was picked, because every
                     ' rcotool call names system_plugin.rco. FileMode.Create truncates an earlier
                     ' copy, so a smaller file leaves no stale tail.
-                    Dim fs As New System.IO.FileStream("c:\test\system_plugin.rco", IO.FileMode.Create, IO.FileAccess.ReadWrite)
+                    Dim fs As New System.IO.FileStream("/test/system_plugin.rco", IO.FileMode.Create, IO.FileAccess.ReadWrite)
                     br = New BinaryReader(fi)
                     bw = New BinaryWriter(fs)
 
@@ -235,21 +235,21 @@ Public Class Form3
         Dim vpk As New Process
         ' Made before the existence check so the path is valid for later steps, even though the
         ' check then fails when nothing has been browsed yet.
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
 
             ' Only the Browse button creates this file and only the Close button deletes it, so a
             ' fresh visit to this form needs a new Browse first.
-            Dim check1 As Boolean = File.Exists("c:\test\system_plugin.rco")
+            Dim check1 As Boolean = File.Exists("/test/system_plugin.rco")
             If check1 = True Then
                 ' Overwrite is True because this copy happens on every click and rcotool.exe is
                 ' still there from the previous run.
-                File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
+                File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
                 ' The relative name system_plugin.rco in the arguments, the bare name "rcotool"
                 ' and the .vag it leaves behind are all looked for in the current directory, so
                 ' the directory must change to c:\test before Start.
-                ChDir("c:\test\")
+                ChDir("/test/")
                 ' UseShellExecute must be False for CreateNoWindow to take effect, so no console
                 ' window opens for the tool.
                 vpk.StartInfo.UseShellExecute = False
@@ -267,10 +267,10 @@ Public Class Form3
                 vpk.Close()
                 ' The destination folder is made on the first sound only. The later copies go into
                 ' the same folder.
-                CreateDirectory((dave) & "\Extracted Vags")
+                CreateDirectory((dave) & "/Extracted Vags")
                 ' The name copied here must match the resource name passed to rcotool above, plus
                 ' ".vag". An existing file on the desktop is replaced.
-                File.Copy("c:\test\snd_cursor.vag", dave & "\Extracted Vags\snd_cursor.vag", True)
+                File.Copy("/test/snd_cursor.vag", dave & "/Extracted Vags/snd_cursor.vag", True)
 
 
             Else
@@ -296,14 +296,14 @@ Public Class Form3
     Private Sub BackgroundWorker2_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
 
         Dim vpk As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
 
-            Dim check1 As Boolean = File.Exists("c:\test\system_plugin.rco")
+            Dim check1 As Boolean = File.Exists("/test/system_plugin.rco")
             If check1 = True Then
-                File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                ChDir("c:\test\")
+                File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                ChDir("/test/")
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
@@ -315,8 +315,8 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                CreateDirectory((dave) & "\Extracted Vags")
-                File.Copy("c:\test\snd_decide.vag", dave & "\Extracted Vags\snd_decide.vag", True)
+                CreateDirectory((dave) & "/Extracted Vags")
+                File.Copy("/test/snd_decide.vag", dave & "/Extracted Vags/snd_decide.vag", True)
 
 
             Else
@@ -338,14 +338,14 @@ Public Class Form3
     Private Sub BackgroundWorker3_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker3.DoWork
 
         Dim vpk As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
 
-            Dim check1 As Boolean = File.Exists("c:\test\system_plugin.rco")
+            Dim check1 As Boolean = File.Exists("/test/system_plugin.rco")
             If check1 = True Then
-                File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                ChDir("c:\test\")
+                File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                ChDir("/test/")
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
@@ -357,8 +357,8 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                CreateDirectory((dave) & "\Extracted Vags")
-                File.Copy("c:\test\snd_cancel.vag", dave & "\Extracted Vags\snd_cancel.vag", True)
+                CreateDirectory((dave) & "/Extracted Vags")
+                File.Copy("/test/snd_cancel.vag", dave & "/Extracted Vags/snd_cancel.vag", True)
 
 
             Else
@@ -380,14 +380,14 @@ Public Class Form3
     Private Sub BackgroundWorker4_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker4.DoWork
 
         Dim vpk As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
 
-            Dim check1 As Boolean = File.Exists("c:\test\system_plugin.rco")
+            Dim check1 As Boolean = File.Exists("/test/system_plugin.rco")
             If check1 = True Then
-                File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                ChDir("c:\test\")
+                File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                ChDir("/test/")
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
@@ -399,8 +399,8 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                CreateDirectory((dave) & "\Extracted Vags")
-                File.Copy("c:\test\snd_category_decide.vag", dave & "\Extracted Vags\snd_category_decide.vag", True)
+                CreateDirectory((dave) & "/Extracted Vags")
+                File.Copy("/test/snd_category_decide.vag", dave & "/Extracted Vags/snd_category_decide.vag", True)
 
 
             Else
@@ -422,14 +422,14 @@ Public Class Form3
     Private Sub BackgroundWorker5_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker5.DoWork
 
         Dim vpk As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
 
-            Dim check1 As Boolean = File.Exists("c:\test\system_plugin.rco")
+            Dim check1 As Boolean = File.Exists("/test/system_plugin.rco")
             If check1 = True Then
-                File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                ChDir("c:\test\")
+                File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                ChDir("/test/")
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
@@ -441,8 +441,8 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                CreateDirectory((dave) & "\Extracted Vags")
-                File.Copy("c:\test\snd_option.vag", dave & "\Extracted Vags\snd_option.vag", True)
+                CreateDirectory((dave) & "/Extracted Vags")
+                File.Copy("/test/snd_option.vag", dave & "/Extracted Vags/snd_option.vag", True)
 
 
             Else
@@ -464,14 +464,14 @@ Public Class Form3
     Private Sub BackgroundWorker6_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker6.DoWork
 
         Dim vpk As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
 
-            Dim check1 As Boolean = File.Exists("c:\test\system_plugin.rco")
+            Dim check1 As Boolean = File.Exists("/test/system_plugin.rco")
             If check1 = True Then
-                File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                ChDir("c:\test\")
+                File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                ChDir("/test/")
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
@@ -483,8 +483,8 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                CreateDirectory((dave) & "\Extracted Vags")
-                File.Copy("c:\test\snd_error.vag", dave & "\Extracted Vags\snd_error.vag", True)
+                CreateDirectory((dave) & "/Extracted Vags")
+                File.Copy("/test/snd_error.vag", dave & "/Extracted Vags/snd_error.vag", True)
 
 
             Else
@@ -504,14 +504,14 @@ Public Class Form3
 
     Private Sub BackgroundWorker7_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker7.DoWork
         Dim vpk As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
 
-            Dim check1 As Boolean = File.Exists("c:\test\system_plugin.rco")
+            Dim check1 As Boolean = File.Exists("/test/system_plugin.rco")
             If check1 = True Then
-                File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                ChDir("c:\test\")
+                File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                ChDir("/test/")
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
@@ -523,8 +523,8 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                CreateDirectory((dave) & "\Extracted Vags")
-                File.Copy("c:\test\snd_system_ok.vag", dave & "\Extracted Vags\snd_system_ok.vag", True)
+                CreateDirectory((dave) & "/Extracted Vags")
+                File.Copy("/test/snd_system_ok.vag", dave & "/Extracted Vags/snd_system_ok.vag", True)
 
 
             Else
@@ -545,14 +545,14 @@ Public Class Form3
 
     Private Sub BackgroundWorker8_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker8.DoWork
         Dim vpk As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
 
-            Dim check1 As Boolean = File.Exists("c:\test\system_plugin.rco")
+            Dim check1 As Boolean = File.Exists("/test/system_plugin.rco")
             If check1 = True Then
-                File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                ChDir("c:\test\")
+                File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                ChDir("/test/")
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
@@ -564,8 +564,8 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                CreateDirectory((dave) & "\Extracted Vags")
-                File.Copy("c:\test\snd_system_ng.vag", dave & "\Extracted Vags\snd_system_ng.vag", True)
+                CreateDirectory((dave) & "/Extracted Vags")
+                File.Copy("/test/snd_system_ng.vag", dave & "/Extracted Vags/snd_system_ng.vag", True)
 
 
             Else
@@ -586,16 +586,16 @@ Public Class Form3
     Private Sub BackgroundWorker9_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker9.DoWork
 
         Dim vpk As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
 
-            Dim check1 As Boolean = File.Exists("c:\test\system_plugin.rco")
+            Dim check1 As Boolean = File.Exists("/test/system_plugin.rco")
             If check1 = True Then
-                File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
+                File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
                 ' All eight extractions run in c:\test with one directory change. The reset at the
                 ' end of this method restores it once.
-                ChDir("c:\test\")
+                ChDir("/test/")
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
@@ -611,10 +611,10 @@ Public Class Form3
                 ' Close releases the previous run so the same Process object can be started again
                 ' for the next sound.
                 vpk.Close()
-                CreateDirectory((dave) & "\Extracted Vags")
+                CreateDirectory((dave) & "/Extracted Vags")
                 ' Any failure from here on skips the remaining sounds. Files already copied to the
                 ' desktop stay there.
-                File.Copy("c:\test\snd_cursor.vag", dave & "\Extracted Vags\snd_cursor.vag", True)
+                File.Copy("/test/snd_cursor.vag", dave & "/Extracted Vags/snd_cursor.vag", True)
 
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
@@ -627,7 +627,7 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                File.Copy("c:\test\snd_decide.vag", dave & "\Extracted Vags\snd_decide.vag", True)
+                File.Copy("/test/snd_decide.vag", dave & "/Extracted Vags/snd_decide.vag", True)
 
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
@@ -640,7 +640,7 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                File.Copy("c:\test\snd_cancel.vag", dave & "\Extracted Vags\snd_cancel.vag", True)
+                File.Copy("/test/snd_cancel.vag", dave & "/Extracted Vags/snd_cancel.vag", True)
 
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
@@ -653,7 +653,7 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                File.Copy("c:\test\snd_category_decide.vag", dave & "\Extracted Vags\snd_category_decide.vag", True)
+                File.Copy("/test/snd_category_decide.vag", dave & "/Extracted Vags/snd_category_decide.vag", True)
 
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
@@ -666,7 +666,7 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                File.Copy("c:\test\snd_option.vag", dave & "\Extracted Vags\snd_option.vag", True)
+                File.Copy("/test/snd_option.vag", dave & "/Extracted Vags/snd_option.vag", True)
 
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
@@ -679,7 +679,7 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                File.Copy("c:\test\snd_error.vag", dave & "\Extracted Vags\snd_error.vag", True)
+                File.Copy("/test/snd_error.vag", dave & "/Extracted Vags/snd_error.vag", True)
 
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
@@ -692,7 +692,7 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                File.Copy("c:\test\snd_system_ok.vag", dave & "\Extracted Vags\snd_system_ok.vag", True)
+                File.Copy("/test/snd_system_ok.vag", dave & "/Extracted Vags/snd_system_ok.vag", True)
 
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
@@ -705,7 +705,7 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                File.Copy("c:\test\snd_system_ng.vag", dave & "\Extracted Vags\snd_system_ng.vag", True)
+                File.Copy("/test/snd_system_ng.vag", dave & "/Extracted Vags/snd_system_ng.vag", True)
 
 
             Else

@@ -5,13 +5,13 @@ Public Class Form4
     Dim dave As String = System.Environment.GetFolderPath( _
     System.Environment.SpecialFolder.Desktop)
     Dim sfile As String = IO.Path.GetTempFileName
-    Dim tfile As String = "files\csprco.txt"
+    Dim tfile As String = "files/csprco.txt"
     ''' <summary>
     ''' Reference bytes for the header tests in the sound buttons. The path is relative to the
     ''' current directory, which must be the application folder when those tests run.
     ''' </summary>
-    Dim check As String = "files\1234.txt"
-    Dim start As String = "files\sfile.bin"
+    Dim check As String = "files/1234.txt"
+    Dim start As String = "files/sfile.bin"
     Dim bytes(10) As Byte
 
     'we need a function to compare files
@@ -114,14 +114,14 @@ Public Class Form4
         ofd.RestoreDirectory = True
 
         ' Only c:\try1 is needed here; the sound buttons create c:\try themselves.
-        Dim Result As Boolean = CreateDirectory("C:\try1")
+        Dim Result As Boolean = CreateDirectory("/try1")
 
         If ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then 'what to do after you done browse
             Try
                 If Not (ofd.FileName Is Nothing) Then
                     ' Overwrite is on, so choosing a second .rco starts editing over from that
                     ' file.
-                    System.IO.File.Copy(ofd.FileName, "c:\try1\system_plugin.rco", True)
+                    System.IO.File.Copy(ofd.FileName, "/try1/system_plugin.rco", True)
                 End If
             Catch Ex As Exception
                 MessageBox.Show(Ex.Message)
@@ -146,12 +146,12 @@ Public Class Form4
 
         ' Both work folders are made before anything else. A folder that already exists is fine,
         ' because DirectoryInfo.Create leaves it as it is.
-        Dim Result As Boolean = CreateDirectory("C:\try")
-        Dim Result1 As Boolean = CreateDirectory("C:\try1")
+        Dim Result As Boolean = CreateDirectory("/try")
+        Dim Result1 As Boolean = CreateDirectory("/try1")
 
         ' Without the working copy from Browse there is nothing for rcotool to edit, so the file
         ' dialog is not shown at all.
-        If Not (System.IO.File.Exists("c:\try1\system_plugin.rco")) Then
+        If Not (System.IO.File.Exists("/try1/system_plugin.rco")) Then
             MessageBox.Show("you didnt browse to you system_plugin.rco to edit")
             Exit Sub
         End If
@@ -164,7 +164,7 @@ Public Class Form4
                 If ext = ".vag" Then
                     ' Overwrites any snd_cursor.vag already in c:\try1, so the last file chosen is
                     ' the one inserted.
-                    System.IO.File.Copy(ofd.FileName, "c:\try1\snd_cursor.vag", True)
+                    System.IO.File.Copy(ofd.FileName, "/try1/snd_cursor.vag", True)
                     ' The worker starts at once. It finds no new 1.wav in c:\try, and rcotool then
                     ' inserts the file copied above.
                     BackgroundWorker1.RunWorkerAsync()
@@ -179,7 +179,7 @@ Public Class Form4
                 ' OpenOrCreate does not truncate. 123.bin stays exactly four bytes long only
                 ' because every write to it in this handler is four bytes and c:\try is emptied
                 ' between runs.
-                Dim fso As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                Dim fso As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 Dim br As BinaryReader = New BinaryReader(fs)
                 Dim bw As BinaryWriter = New BinaryWriter(fso)
                 ' buff(4) has five elements, indices 0 to 4; only the first four are filled and
@@ -201,13 +201,13 @@ Public Class Form4
                 fso.Close()
                 ' A match at offset 52 rejects the file and removes c:\try with 123.bin. c:\try1
                 ' and any edits already made to the working copy are kept.
-                If FileCompare("C:\try\123.bin", check) = True Then
+                If FileCompare("/try/123.bin", check) = True Then
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
                 Else
                     Dim ggg As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                    Dim vvv As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    Dim vvv As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     Dim pp As BinaryReader = New BinaryReader(ggg)
                     Dim uu As BinaryWriter = New BinaryWriter(vvv)
                     Dim leg(4) As Byte
@@ -229,10 +229,10 @@ Public Class Form4
                     ' The Then branch is empty on purpose. On a match, 123.bin keeps the offset-36
                     ' bytes; only on a mismatch is it overwritten with the bytes at offset 50. So
                     ' the sound passes when either offset matches the reference.
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                     Else
                         Dim gggv As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                        Dim vvvc As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                        Dim vvvc As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                         Dim op As BinaryReader = New BinaryReader(gggv)
                         Dim uio As BinaryWriter = New BinaryWriter(vvvc)
                         Dim legh(4) As Byte
@@ -252,14 +252,14 @@ Public Class Form4
                     ' When neither offset matched, 1.wav is not written, yet the form is still
                     ' hidden and the worker still started below. rcotool then runs only if an
                     ' snd_cursor.vag is already in c:\try1.
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                         Try
                             If Not (ofd.FileName Is Nothing) Then
                                 Dim fe As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
                                 ' OpenOrCreate does not truncate. c:\try is deleted at the end of
                                 ' every worker run, so 1.wav is normally absent here and ends up
                                 ' the same length as the source.
-                                Dim freeze As New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                                Dim freeze As New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                                 Dim rd As BinaryReader = New BinaryReader(fe)
                                 Dim h As BinaryWriter = New BinaryWriter(freeze)
                                 Dim cat As Byte
@@ -311,10 +311,10 @@ Public Class Form4
         ofd.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         ofd.RestoreDirectory = True
 
-        Dim Result As Boolean = CreateDirectory("C:\try")
-        Dim Result1 As Boolean = CreateDirectory("C:\try1")
+        Dim Result As Boolean = CreateDirectory("/try")
+        Dim Result1 As Boolean = CreateDirectory("/try1")
 
-        If Not (System.IO.File.Exists("c:\try1\system_plugin.rco")) Then
+        If Not (System.IO.File.Exists("/try1/system_plugin.rco")) Then
             MessageBox.Show("you didnt browse to you system_plugin.rco to edit")
             Exit Sub
         End If
@@ -325,7 +325,7 @@ Public Class Form4
                 ' Only a lower-case ".vag" takes this path; other casing goes through the header
                 ' tests.
                 If ext = ".vag" Then
-                    System.IO.File.Copy(ofd.FileName, "c:\try1\snd_decide.vag", True)
+                    System.IO.File.Copy(ofd.FileName, "/try1/snd_decide.vag", True)
                     BackgroundWorker2.RunWorkerAsync()
                     Form5.Show()
                     Me.Hide()
@@ -333,7 +333,7 @@ Public Class Form4
                 End If
 
                 Dim fs As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                Dim fso As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                Dim fso As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 Dim br As BinaryReader = New BinaryReader(fs)
                 Dim bw As BinaryWriter = New BinaryWriter(fso)
                 Dim buff(4) As Byte
@@ -348,14 +348,14 @@ Public Class Form4
                 bw.Close()
                 fs.Close()
                 fso.Close()
-                If FileCompare("C:\try\123.bin", check) = True Then
+                If FileCompare("/try/123.bin", check) = True Then
                     ' A match at offset 52 rejects the file; c:\try1 and earlier edits are kept.
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
                 Else
                     Dim ggg As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                    Dim vvv As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    Dim vvv As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     Dim pp As BinaryReader = New BinaryReader(ggg)
                     Dim uu As BinaryWriter = New BinaryWriter(vvv)
                     Dim leg(4) As Byte
@@ -374,10 +374,10 @@ Public Class Form4
                     vvv.Close()
                     ' Empty Then branch: a match at offset 36 keeps those bytes; otherwise offset
                     ' 50 is tried.
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                     Else
                         Dim gggv As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                        Dim vvvc As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                        Dim vvvc As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                         Dim op As BinaryReader = New BinaryReader(gggv)
                         Dim uio As BinaryWriter = New BinaryWriter(vvvc)
                         Dim legh(4) As Byte
@@ -392,11 +392,11 @@ Public Class Form4
                         gggv.Close()
                         vvvc.Close()
                     End If
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                         Try
                             If Not (ofd.FileName Is Nothing) Then
                                 Dim fe As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                                Dim freeze As New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                                Dim freeze As New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                                 Dim rd As BinaryReader = New BinaryReader(fe)
                                 Dim h As BinaryWriter = New BinaryWriter(freeze)
                                 Dim cat As Byte
@@ -442,10 +442,10 @@ Public Class Form4
         ofd.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         ofd.RestoreDirectory = True
 
-        Dim Result As Boolean = CreateDirectory("C:\try")
-        Dim Result1 As Boolean = CreateDirectory("C:\try1")
+        Dim Result As Boolean = CreateDirectory("/try")
+        Dim Result1 As Boolean = CreateDirectory("/try1")
 
-        If Not (System.IO.File.Exists("c:\try1\system_plugin.rco")) Then
+        If Not (System.IO.File.Exists("/try1/system_plugin.rco")) Then
             MessageBox.Show("you didnt browse to you system_plugin.rco to edit")
             Exit Sub
         End If
@@ -454,7 +454,7 @@ Public Class Form4
             Try
                 Dim ext As String = System.IO.Path.GetExtension(ofd.FileName) 'get extension
                 If ext = ".vag" Then
-                    System.IO.File.Copy(ofd.FileName, "c:\try1\snd_cancel.vag", True)
+                    System.IO.File.Copy(ofd.FileName, "/try1/snd_cancel.vag", True)
                     BackgroundWorker3.RunWorkerAsync()
                     Form5.Show()
                     Me.Hide()
@@ -462,7 +462,7 @@ Public Class Form4
                 End If
 
                 Dim fs As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                Dim fso As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                Dim fso As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 Dim br As BinaryReader = New BinaryReader(fs)
                 Dim bw As BinaryWriter = New BinaryWriter(fso)
                 Dim buff(4) As Byte
@@ -477,13 +477,13 @@ Public Class Form4
                 bw.Close()
                 fs.Close()
                 fso.Close()
-                If FileCompare("C:\try\123.bin", check) = True Then
+                If FileCompare("/try/123.bin", check) = True Then
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
                 Else
                     Dim ggg As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                    Dim vvv As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    Dim vvv As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     Dim pp As BinaryReader = New BinaryReader(ggg)
                     Dim uu As BinaryWriter = New BinaryWriter(vvv)
                     Dim leg(4) As Byte
@@ -502,10 +502,10 @@ Public Class Form4
                     vvv.Close()
                     ' Empty Then branch: a match at offset 36 keeps those bytes; otherwise offset
                     ' 50 is tried.
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                     Else
                         Dim gggv As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                        Dim vvvc As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                        Dim vvvc As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                         Dim op As BinaryReader = New BinaryReader(gggv)
                         Dim uio As BinaryWriter = New BinaryWriter(vvvc)
                         Dim legh(4) As Byte
@@ -520,11 +520,11 @@ Public Class Form4
                         gggv.Close()
                         vvvc.Close()
                     End If
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                         Try
                             If Not (ofd.FileName Is Nothing) Then
                                 Dim fe As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                                Dim freeze As New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                                Dim freeze As New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                                 Dim rd As BinaryReader = New BinaryReader(fe)
                                 Dim h As BinaryWriter = New BinaryWriter(freeze)
                                 Dim cat As Byte
@@ -570,10 +570,10 @@ Public Class Form4
         ofd.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         ofd.RestoreDirectory = True
 
-        Dim Result As Boolean = CreateDirectory("C:\try")
-        Dim Result1 As Boolean = CreateDirectory("C:\try1")
+        Dim Result As Boolean = CreateDirectory("/try")
+        Dim Result1 As Boolean = CreateDirectory("/try1")
 
-        If Not (System.IO.File.Exists("c:\try1\system_plugin.rco")) Then
+        If Not (System.IO.File.Exists("/try1/system_plugin.rco")) Then
             MessageBox.Show("you didnt browse to you system_plugin.rco to edit")
             Exit Sub
         End If
@@ -582,7 +582,7 @@ Public Class Form4
             Try
                 Dim ext As String = System.IO.Path.GetExtension(ofd.FileName) 'get extension
                 If ext = ".vag" Then
-                    System.IO.File.Copy(ofd.FileName, "c:\try1\snd_category_decide.vag", True)
+                    System.IO.File.Copy(ofd.FileName, "/try1/snd_category_decide.vag", True)
                     BackgroundWorker4.RunWorkerAsync()
                     Form5.Show()
                     Me.Hide()
@@ -590,7 +590,7 @@ Public Class Form4
                 End If
 
                 Dim fs As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                Dim fso As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                Dim fso As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 Dim br As BinaryReader = New BinaryReader(fs)
                 Dim bw As BinaryWriter = New BinaryWriter(fso)
                 Dim buff(4) As Byte
@@ -605,13 +605,13 @@ Public Class Form4
                 bw.Close()
                 fs.Close()
                 fso.Close()
-                If FileCompare("C:\try\123.bin", check) = True Then
+                If FileCompare("/try/123.bin", check) = True Then
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
                 Else
                     Dim ggg As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                    Dim vvv As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    Dim vvv As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     Dim pp As BinaryReader = New BinaryReader(ggg)
                     Dim uu As BinaryWriter = New BinaryWriter(vvv)
                     Dim leg(4) As Byte
@@ -630,10 +630,10 @@ Public Class Form4
                     vvv.Close()
                     ' Empty Then branch: a match at offset 36 keeps those bytes; otherwise offset
                     ' 50 is tried.
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                     Else
                         Dim gggv As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                        Dim vvvc As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                        Dim vvvc As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                         Dim op As BinaryReader = New BinaryReader(gggv)
                         Dim uio As BinaryWriter = New BinaryWriter(vvvc)
                         Dim legh(4) As Byte
@@ -648,11 +648,11 @@ Public Class Form4
                         gggv.Close()
                         vvvc.Close()
                     End If
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                         Try
                             If Not (ofd.FileName Is Nothing) Then
                                 Dim fe As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                                Dim freeze As New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                                Dim freeze As New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                                 Dim rd As BinaryReader = New BinaryReader(fe)
                                 Dim h As BinaryWriter = New BinaryWriter(freeze)
                                 Dim cat As Byte
@@ -696,10 +696,10 @@ Public Class Form4
         ofd.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         ofd.RestoreDirectory = True
 
-        Dim Result As Boolean = CreateDirectory("C:\try")
-        Dim Result1 As Boolean = CreateDirectory("C:\try1")
+        Dim Result As Boolean = CreateDirectory("/try")
+        Dim Result1 As Boolean = CreateDirectory("/try1")
 
-        If Not (System.IO.File.Exists("c:\try1\system_plugin.rco")) Then
+        If Not (System.IO.File.Exists("/try1/system_plugin.rco")) Then
             MessageBox.Show("you didnt browse to you system_plugin.rco to edit")
             Exit Sub
         End If
@@ -708,7 +708,7 @@ Public Class Form4
             Try
                 Dim ext As String = System.IO.Path.GetExtension(ofd.FileName) 'get extension
                 If ext = ".vag" Then
-                    System.IO.File.Copy(ofd.FileName, "c:\try1\snd_option.vag", True)
+                    System.IO.File.Copy(ofd.FileName, "/try1/snd_option.vag", True)
                     BackgroundWorker5.RunWorkerAsync()
                     Form5.Show()
                     Me.Hide()
@@ -717,7 +717,7 @@ Public Class Form4
 
 
                 Dim fs As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                Dim fso As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                Dim fso As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 Dim br As BinaryReader = New BinaryReader(fs)
                 Dim bw As BinaryWriter = New BinaryWriter(fso)
                 Dim buff(4) As Byte
@@ -732,13 +732,13 @@ Public Class Form4
                 bw.Close()
                 fs.Close()
                 fso.Close()
-                If FileCompare("C:\try\123.bin", check) = True Then
+                If FileCompare("/try/123.bin", check) = True Then
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
                 Else
                     Dim ggg As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                    Dim vvv As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    Dim vvv As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     Dim pp As BinaryReader = New BinaryReader(ggg)
                     Dim uu As BinaryWriter = New BinaryWriter(vvv)
                     Dim leg(4) As Byte
@@ -757,10 +757,10 @@ Public Class Form4
                     vvv.Close()
                     ' Empty Then branch: a match at offset 36 keeps those bytes; otherwise offset
                     ' 50 is tried.
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                     Else
                         Dim gggv As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                        Dim vvvc As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                        Dim vvvc As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                         Dim op As BinaryReader = New BinaryReader(gggv)
                         Dim uio As BinaryWriter = New BinaryWriter(vvvc)
                         Dim legh(4) As Byte
@@ -775,11 +775,11 @@ Public Class Form4
                         gggv.Close()
                         vvvc.Close()
                     End If
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                         Try
                             If Not (ofd.FileName Is Nothing) Then
                                 Dim fe As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                                Dim freeze As New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                                Dim freeze As New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                                 Dim rd As BinaryReader = New BinaryReader(fe)
                                 Dim h As BinaryWriter = New BinaryWriter(freeze)
                                 Dim cat As Byte
@@ -823,10 +823,10 @@ Public Class Form4
         ofd.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         ofd.RestoreDirectory = True
 
-        Dim Result As Boolean = CreateDirectory("C:\try")
-        Dim Result1 As Boolean = CreateDirectory("C:\try1")
+        Dim Result As Boolean = CreateDirectory("/try")
+        Dim Result1 As Boolean = CreateDirectory("/try1")
 
-        If Not (System.IO.File.Exists("c:\try1\system_plugin.rco")) Then
+        If Not (System.IO.File.Exists("/try1/system_plugin.rco")) Then
             MessageBox.Show("you didnt browse to you system_plugin.rco to edit")
             Exit Sub
         End If
@@ -835,7 +835,7 @@ Public Class Form4
             Try
                 Dim ext As String = System.IO.Path.GetExtension(ofd.FileName) 'get extension
                 If ext = ".vag" Then
-                    System.IO.File.Copy(ofd.FileName, "c:\try1\snd_error.vag", True)
+                    System.IO.File.Copy(ofd.FileName, "/try1/snd_error.vag", True)
                     BackgroundWorker6.RunWorkerAsync()
                     Form5.Show()
                     Me.Hide()
@@ -843,7 +843,7 @@ Public Class Form4
                 End If
 
                 Dim fs As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                Dim fso As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                Dim fso As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 Dim br As BinaryReader = New BinaryReader(fs)
                 Dim bw As BinaryWriter = New BinaryWriter(fso)
                 Dim buff(4) As Byte
@@ -858,13 +858,13 @@ Public Class Form4
                 bw.Close()
                 fs.Close()
                 fso.Close()
-                If FileCompare("C:\try\123.bin", check) = True Then
+                If FileCompare("/try/123.bin", check) = True Then
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
                 Else
                     Dim ggg As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                    Dim vvv As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    Dim vvv As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     Dim pp As BinaryReader = New BinaryReader(ggg)
                     Dim uu As BinaryWriter = New BinaryWriter(vvv)
                     Dim leg(4) As Byte
@@ -883,10 +883,10 @@ Public Class Form4
                     vvv.Close()
                     ' Empty Then branch: a match at offset 36 keeps those bytes; otherwise offset
                     ' 50 is tried.
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                     Else
                         Dim gggv As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                        Dim vvvc As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                        Dim vvvc As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                         Dim op As BinaryReader = New BinaryReader(gggv)
                         Dim uio As BinaryWriter = New BinaryWriter(vvvc)
                         Dim legh(4) As Byte
@@ -901,11 +901,11 @@ Public Class Form4
                         gggv.Close()
                         vvvc.Close()
                     End If
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                         Try
                             If Not (ofd.FileName Is Nothing) Then
                                 Dim fe As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                                Dim freeze As New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                                Dim freeze As New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                                 Dim rd As BinaryReader = New BinaryReader(fe)
                                 Dim h As BinaryWriter = New BinaryWriter(freeze)
                                 Dim cat As Byte
@@ -949,10 +949,10 @@ Public Class Form4
         ofd.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         ofd.RestoreDirectory = True
 
-        Dim Result As Boolean = CreateDirectory("C:\try")
-        Dim Result1 As Boolean = CreateDirectory("C:\try1")
+        Dim Result As Boolean = CreateDirectory("/try")
+        Dim Result1 As Boolean = CreateDirectory("/try1")
 
-        If Not (System.IO.File.Exists("c:\try1\system_plugin.rco")) Then
+        If Not (System.IO.File.Exists("/try1/system_plugin.rco")) Then
             MessageBox.Show("you didnt browse to you system_plugin.rco to edit")
             Exit Sub
         End If
@@ -961,7 +961,7 @@ Public Class Form4
             Try
                 Dim ext As String = System.IO.Path.GetExtension(ofd.FileName) 'get extension
                 If ext = ".vag" Then
-                    System.IO.File.Copy(ofd.FileName, "c:\try1\snd_system_ok.vag", True)
+                    System.IO.File.Copy(ofd.FileName, "/try1/snd_system_ok.vag", True)
                     BackgroundWorker7.RunWorkerAsync()
                     Form5.Show()
                     Me.Hide()
@@ -969,7 +969,7 @@ Public Class Form4
                 End If
 
                 Dim fs As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                Dim fso As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                Dim fso As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 Dim br As BinaryReader = New BinaryReader(fs)
                 Dim bw As BinaryWriter = New BinaryWriter(fso)
                 Dim buff(4) As Byte
@@ -984,13 +984,13 @@ Public Class Form4
                 bw.Close()
                 fs.Close()
                 fso.Close()
-                If FileCompare("C:\try\123.bin", check) = True Then
+                If FileCompare("/try/123.bin", check) = True Then
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
                 Else
                     Dim ggg As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                    Dim vvv As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    Dim vvv As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     Dim pp As BinaryReader = New BinaryReader(ggg)
                     Dim uu As BinaryWriter = New BinaryWriter(vvv)
                     Dim leg(4) As Byte
@@ -1009,10 +1009,10 @@ Public Class Form4
                     vvv.Close()
                     ' Empty Then branch: a match at offset 36 keeps those bytes; otherwise offset
                     ' 50 is tried.
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                     Else
                         Dim gggv As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                        Dim vvvc As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                        Dim vvvc As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                         Dim op As BinaryReader = New BinaryReader(gggv)
                         Dim uio As BinaryWriter = New BinaryWriter(vvvc)
                         Dim legh(4) As Byte
@@ -1027,11 +1027,11 @@ Public Class Form4
                         gggv.Close()
                         vvvc.Close()
                     End If
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                         Try
                             If Not (ofd.FileName Is Nothing) Then
                                 Dim fe As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                                Dim freeze As New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                                Dim freeze As New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                                 Dim rd As BinaryReader = New BinaryReader(fe)
                                 Dim h As BinaryWriter = New BinaryWriter(freeze)
                                 Dim cat As Byte
@@ -1075,10 +1075,10 @@ Public Class Form4
         ofd.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         ofd.RestoreDirectory = True
 
-        Dim Result As Boolean = CreateDirectory("C:\try")
-        Dim Result1 As Boolean = CreateDirectory("C:\try1")
+        Dim Result As Boolean = CreateDirectory("/try")
+        Dim Result1 As Boolean = CreateDirectory("/try1")
 
-        If Not (System.IO.File.Exists("c:\try1\system_plugin.rco")) Then
+        If Not (System.IO.File.Exists("/try1/system_plugin.rco")) Then
             MessageBox.Show("you didnt browse to you system_plugin.rco to edit")
             Exit Sub
         End If
@@ -1087,7 +1087,7 @@ Public Class Form4
             Try
                 Dim ext As String = System.IO.Path.GetExtension(ofd.FileName) 'get extension
                 If ext = ".vag" Then
-                    System.IO.File.Copy(ofd.FileName, "c:\try1\snd_system_ng.vag", True)
+                    System.IO.File.Copy(ofd.FileName, "/try1/snd_system_ng.vag", True)
                     BackgroundWorker8.RunWorkerAsync()
                     Form5.Show()
                     Me.Hide()
@@ -1095,7 +1095,7 @@ Public Class Form4
                 End If
 
                 Dim fs As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                Dim fso As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                Dim fso As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                 Dim br As BinaryReader = New BinaryReader(fs)
                 Dim bw As BinaryWriter = New BinaryWriter(fso)
                 Dim buff(4) As Byte
@@ -1110,13 +1110,13 @@ Public Class Form4
                 bw.Close()
                 fs.Close()
                 fso.Close()
-                If FileCompare("C:\try\123.bin", check) = True Then
+                If FileCompare("/try/123.bin", check) = True Then
                     MessageBox.Show("This is a atrac3 wav file.please uncompress before trying again")
-                    DeleteDirectory("C:\try")
+                    DeleteDirectory("/try")
                     Exit Sub
                 Else
                     Dim ggg As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                    Dim vvv As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                    Dim vvv As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                     Dim pp As BinaryReader = New BinaryReader(ggg)
                     Dim uu As BinaryWriter = New BinaryWriter(vvv)
                     Dim leg(4) As Byte
@@ -1135,10 +1135,10 @@ Public Class Form4
                     vvv.Close()
                     ' Empty Then branch: a match at offset 36 keeps those bytes; otherwise offset
                     ' 50 is tried.
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                     Else
                         Dim gggv As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                        Dim vvvc As New FileStream("C:\try\123.bin", FileMode.OpenOrCreate, FileAccess.Write)
+                        Dim vvvc As New FileStream("/try/123.bin", FileMode.OpenOrCreate, FileAccess.Write)
                         Dim op As BinaryReader = New BinaryReader(gggv)
                         Dim uio As BinaryWriter = New BinaryWriter(vvvc)
                         Dim legh(4) As Byte
@@ -1153,11 +1153,11 @@ Public Class Form4
                         gggv.Close()
                         vvvc.Close()
                     End If
-                    If FileCompare("C:\try\123.bin", check) = True Then
+                    If FileCompare("/try/123.bin", check) = True Then
                         Try
                             If Not (ofd.FileName Is Nothing) Then
                                 Dim fe As New FileStream(ofd.FileName, FileMode.Open, FileAccess.Read)
-                                Dim freeze As New FileStream("c:\try\1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                                Dim freeze As New FileStream("/try/1.wav", FileMode.OpenOrCreate, FileAccess.ReadWrite)
                                 Dim rd As BinaryReader = New BinaryReader(fe)
                                 Dim h As BinaryWriter = New BinaryWriter(freeze)
                                 Dim cat As Byte
@@ -1194,8 +1194,8 @@ Public Class Form4
     ''' </summary>
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         ' Each delete fails quietly when the folder is missing or something in it is still open.
-        DeleteDirectory("C:\try1")
-        DeleteDirectory("C:\try")
+        DeleteDirectory("/try1")
+        DeleteDirectory("/try")
         Me.Close()
         ' Form1 is shown after this form is closed.
         Form1.Show()
@@ -1216,8 +1216,8 @@ Public Class Form4
 
                 ' After a successful save the working copy is gone, so the sound buttons ask for
                 ' Browse again before any further edits.
-                If (System.IO.File.Exists("c:\try1\system_plugin.rco")) Then
-                    Dim ggg As New FileStream("c:\try1\system_plugin.rco", FileMode.Open, FileAccess.Read)
+                If (System.IO.File.Exists("/try1/system_plugin.rco")) Then
+                    Dim ggg As New FileStream("/try1/system_plugin.rco", FileMode.Open, FileAccess.Read)
                     Dim vvv As New FileStream(sfd.FileName, FileMode.Create, FileAccess.ReadWrite)
                     Dim pp As BinaryReader = New BinaryReader(ggg)
                     Dim uu As BinaryWriter = New BinaryWriter(vvv)
@@ -1237,7 +1237,7 @@ Public Class Form4
                     ' c:\try1 is removed only after the streams are closed. If the copy throws,
                     ' this line is skipped and the working copy stays, so the save can be tried
                     ' again.
-                    DeleteDirectory("C:\try1")
+                    DeleteDirectory("/try1")
                 Else
                     ' Shown when Browse was never used, or when a previous save or Close already
                     ' removed the working copy.
@@ -1270,8 +1270,8 @@ Public Class Form4
         ' With UseShellExecute off, the name goes to CreateProcess, which adds .exe when no
         ' extension is given. The "files\" part is relative, so it resolves only while the current
         ' directory is the application folder.
-        execmd1.StartInfo.FileName = "files\part1" 'do any command line tasks must run as admin right click run as admin please
-        execmd1.StartInfo.Arguments = "c:\try\1.wav"
+        execmd1.StartInfo.FileName = "files/part1.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd1.StartInfo.Arguments = "/try/1.wav"
         ' Process.Start throws when files\part1 cannot be found. That happens outside the Try, so
         ' the exception ends DoWork and reaches RunWorkerCompleted as e.Error, and the ChDir at
         ' the end is not reached; the directory has not been changed yet at that point.
@@ -1288,8 +1288,8 @@ Public Class Form4
         execmd2.StartInfo.CreateNoWindow = True
         ' part2 is run on 1_L.WAV and then on 1.wav, each with its own one-second limit. If part1
         ' produced no 1_L.WAV, the tool gets a path to a file that does not exist.
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1_L.WAV"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1_L.WAV"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
@@ -1298,8 +1298,8 @@ Public Class Form4
         execmd2.Close()
         execmd2.StartInfo.UseShellExecute = False
         execmd2.StartInfo.CreateNoWindow = True
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1.wav"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1.wav"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
@@ -1308,32 +1308,32 @@ Public Class Form4
         execmd2.Close()
         ' c:\try1 is made again in case it was removed since the click. DirectoryInfo.Create
         ' leaves an existing folder alone.
-        Dim result As Boolean = CreateDirectory("C:\try1")
+        Dim result As Boolean = CreateDirectory("/try1")
         ' The two copies run in this order, so when both 1_L.vag and 1.vag exist, 1.vag overwrites
         ' the other and is the one inserted.
-        If (System.IO.File.Exists("c:\try\1_L.vag")) Then
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_cursor.vag", True)
+        If (System.IO.File.Exists("/try/1_L.vag")) Then
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_cursor.vag", True)
         End If
 
-        If (System.IO.File.Exists("c:\try\1.vag")) Then
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_cursor.vag", True)
+        If (System.IO.File.Exists("/try/1.vag")) Then
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_cursor.vag", True)
         End If
         Try
             ' rcotool is copied next to the working .rco on every run, overwriting the previous
             ' copy, so it can be started by bare name once ChDir has moved there.
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe", True)
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe", True)
             ' c:\try is removed only after the .vag copies above, so the converted sound survives.
             ' This also clears 1.wav and 123.bin, so the next sound button starts from an empty
             ' folder.
-            DeleteDirectory("C:\try")
+            DeleteDirectory("/try")
 
             ' If no snd_cursor.vag reached c:\try1, rcotool is not started and the working copy
             ' keeps the sound it already had.
-            If (System.IO.File.Exists("c:\try1\snd_cursor.vag")) Then
+            If (System.IO.File.Exists("/try1/snd_cursor.vag")) Then
                 ' ChDir changes the current directory of the whole process, not just this worker
                 ' thread. rcotool is started by bare name and is given its file and entry names
                 ' relative to this folder, so it must run from c:\try1.
-                ChDir("c:\try1\")
+                ChDir("/try1/")
                 execmd1.StartInfo.UseShellExecute = False
                 execmd1.StartInfo.CreateNoWindow = True
                 execmd1.StartInfo.FileName = "rcotool" 'do any command line tasks must run as admin right click run as admin please
@@ -1372,8 +1372,8 @@ Public Class Form4
         ' Create objects for the executable programs.
         execmd1.StartInfo.UseShellExecute = False
         execmd1.StartInfo.CreateNoWindow = True
-        execmd1.StartInfo.FileName = "files\part1" 'do any command line tasks must run as admin right click run as admin please
-        execmd1.StartInfo.Arguments = "c:\try\1.wav"
+        execmd1.StartInfo.FileName = "files/part1.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd1.StartInfo.Arguments = "/try/1.wav"
         execmd1.Start()
         execmd1.WaitForExit(1000)
         If Not (execmd1.HasExited) Then
@@ -1382,8 +1382,8 @@ Public Class Form4
         execmd1.Close()
         execmd2.StartInfo.UseShellExecute = False
         execmd2.StartInfo.CreateNoWindow = True
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1_L.WAV"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1_L.WAV"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
@@ -1392,31 +1392,31 @@ Public Class Form4
         execmd2.Close()
         execmd2.StartInfo.UseShellExecute = False
         execmd2.StartInfo.CreateNoWindow = True
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1.wav"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1.wav"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
         End If
         execmd2.Close()
-        Dim result As Boolean = CreateDirectory("C:\try1")
-        If (System.IO.File.Exists("c:\try\1_L.vag")) Then
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_decide.vag", True)
+        Dim result As Boolean = CreateDirectory("/try1")
+        If (System.IO.File.Exists("/try/1_L.vag")) Then
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_decide.vag", True)
         End If
 
         ' Copied second, so 1.vag wins over 1_L.vag when both exist.
-        If (System.IO.File.Exists("c:\try\1.vag")) Then
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_decide.vag", True)
+        If (System.IO.File.Exists("/try/1.vag")) Then
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_decide.vag", True)
         End If
         Try
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe", True)
-            DeleteDirectory("C:\try")
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe", True)
+            DeleteDirectory("/try")
 
-            If (System.IO.File.Exists("c:\try1\snd_decide.vag")) Then
+            If (System.IO.File.Exists("/try1/snd_decide.vag")) Then
                 ' rcotool and its relative arguments depend on the current directory being
                 ' c:\try1; the process-wide setting is restored after the Try.
-                ChDir("c:\try1\")
+                ChDir("/try1/")
                 execmd1.StartInfo.UseShellExecute = False
                 execmd1.StartInfo.CreateNoWindow = True
                 execmd1.StartInfo.FileName = "rcotool" 'do any command line tasks must run as admin right click run as admin please
@@ -1448,8 +1448,8 @@ Public Class Form4
         ' Create objects for the executable programs.
         execmd1.StartInfo.UseShellExecute = False
         execmd1.StartInfo.CreateNoWindow = True
-        execmd1.StartInfo.FileName = "files\part1" 'do any command line tasks must run as admin right click run as admin please
-        execmd1.StartInfo.Arguments = "c:\try\1.wav"
+        execmd1.StartInfo.FileName = "files/part1.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd1.StartInfo.Arguments = "/try/1.wav"
         execmd1.Start()
         execmd1.WaitForExit(1000)
         If Not (execmd1.HasExited) Then
@@ -1458,8 +1458,8 @@ Public Class Form4
         execmd1.Close()
         execmd2.StartInfo.UseShellExecute = False
         execmd2.StartInfo.CreateNoWindow = True
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1_L.WAV"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1_L.WAV"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
@@ -1468,31 +1468,31 @@ Public Class Form4
         execmd2.Close()
         execmd2.StartInfo.UseShellExecute = False
         execmd2.StartInfo.CreateNoWindow = True
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1.wav"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1.wav"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
         End If
         execmd2.Close()
-        Dim result As Boolean = CreateDirectory("C:\try1")
-        If (System.IO.File.Exists("c:\try\1_L.vag")) Then
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_cancel.vag", True)
+        Dim result As Boolean = CreateDirectory("/try1")
+        If (System.IO.File.Exists("/try/1_L.vag")) Then
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_cancel.vag", True)
         End If
 
         ' Copied second, so 1.vag wins over 1_L.vag when both exist.
-        If (System.IO.File.Exists("c:\try\1.vag")) Then
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_cancel.vag", True)
+        If (System.IO.File.Exists("/try/1.vag")) Then
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_cancel.vag", True)
         End If
 
                 
         Try
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe", True)
-            DeleteDirectory("C:\try")
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe", True)
+            DeleteDirectory("/try")
 
-            If (System.IO.File.Exists("c:\try1\snd_cancel.vag")) Then
-                ChDir("c:\try1\")
+            If (System.IO.File.Exists("/try1/snd_cancel.vag")) Then
+                ChDir("/try1/")
                 execmd1.StartInfo.UseShellExecute = False
                 execmd1.StartInfo.CreateNoWindow = True
                 execmd1.StartInfo.FileName = "rcotool" 'do any command line tasks must run as admin right click run as admin please
@@ -1522,8 +1522,8 @@ Public Class Form4
         ' Create objects for the executable programs.
         execmd1.StartInfo.UseShellExecute = False
         execmd1.StartInfo.CreateNoWindow = True
-        execmd1.StartInfo.FileName = "files\part1" 'do any command line tasks must run as admin right click run as admin please
-        execmd1.StartInfo.Arguments = "c:\try\1.wav"
+        execmd1.StartInfo.FileName = "files/part1.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd1.StartInfo.Arguments = "/try/1.wav"
         execmd1.Start()
         execmd1.WaitForExit(1000)
         If Not (execmd1.HasExited) Then
@@ -1532,8 +1532,8 @@ Public Class Form4
         execmd1.Close()
         execmd2.StartInfo.UseShellExecute = False
         execmd2.StartInfo.CreateNoWindow = True
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1_L.WAV"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1_L.WAV"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
@@ -1542,29 +1542,29 @@ Public Class Form4
         execmd2.Close()
         execmd2.StartInfo.UseShellExecute = False
         execmd2.StartInfo.CreateNoWindow = True
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1.wav"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1.wav"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
         End If
         execmd2.Close()
-        Dim result As Boolean = CreateDirectory("C:\try1")
-        If (System.IO.File.Exists("c:\try\1_L.vag")) Then
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_category_decide.vag", True)
+        Dim result As Boolean = CreateDirectory("/try1")
+        If (System.IO.File.Exists("/try/1_L.vag")) Then
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_category_decide.vag", True)
         End If
 
-        If (System.IO.File.Exists("c:\try\1.vag")) Then
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_category_decide.vag", True)
+        If (System.IO.File.Exists("/try/1.vag")) Then
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_category_decide.vag", True)
         End If
 
         Try
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe", True)
-            DeleteDirectory("C:\try")
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe", True)
+            DeleteDirectory("/try")
 
-            If (System.IO.File.Exists("c:\try1\snd_category_decide.vag")) Then
-                ChDir("c:\try1\")
+            If (System.IO.File.Exists("/try1/snd_category_decide.vag")) Then
+                ChDir("/try1/")
                 execmd1.StartInfo.UseShellExecute = False
                 execmd1.StartInfo.CreateNoWindow = True
                 execmd1.StartInfo.FileName = "rcotool" 'do any command line tasks must run as admin right click run as admin please
@@ -1595,8 +1595,8 @@ Public Class Form4
         ' Create objects for the executable programs.
         execmd1.StartInfo.UseShellExecute = False
         execmd1.StartInfo.CreateNoWindow = True
-        execmd1.StartInfo.FileName = "files\part1" 'do any command line tasks must run as admin right click run as admin please
-        execmd1.StartInfo.Arguments = "c:\try\1.wav"
+        execmd1.StartInfo.FileName = "files/part1.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd1.StartInfo.Arguments = "/try/1.wav"
         execmd1.Start()
         execmd1.WaitForExit(1000)
         If Not (execmd1.HasExited) Then
@@ -1605,8 +1605,8 @@ Public Class Form4
         execmd1.Close()
         execmd2.StartInfo.UseShellExecute = False
         execmd2.StartInfo.CreateNoWindow = True
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1_L.WAV"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1_L.WAV"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
@@ -1615,28 +1615,28 @@ Public Class Form4
         execmd2.Close()
         execmd2.StartInfo.UseShellExecute = False
         execmd2.StartInfo.CreateNoWindow = True
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1.wav"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1.wav"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
         End If
         execmd2.Close()
-        Dim result As Boolean = CreateDirectory("C:\try1")
-        If (System.IO.File.Exists("c:\try\1_L.vag")) Then
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_option.vag", True)
+        Dim result As Boolean = CreateDirectory("/try1")
+        If (System.IO.File.Exists("/try/1_L.vag")) Then
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_option.vag", True)
         End If
 
-        If (System.IO.File.Exists("c:\try\1.vag")) Then
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_option.vag", True)
+        If (System.IO.File.Exists("/try/1.vag")) Then
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_option.vag", True)
         End If
         Try
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe", True)
-            DeleteDirectory("C:\try")
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe", True)
+            DeleteDirectory("/try")
 
-            If (System.IO.File.Exists("c:\try1\snd_option.vag")) Then
-                ChDir("c:\try1\")
+            If (System.IO.File.Exists("/try1/snd_option.vag")) Then
+                ChDir("/try1/")
                 execmd1.StartInfo.UseShellExecute = False
                 execmd1.StartInfo.CreateNoWindow = True
                 execmd1.StartInfo.FileName = "rcotool" 'do any command line tasks must run as admin right click run as admin please
@@ -1666,8 +1666,8 @@ Public Class Form4
         ' Create objects for the executable programs.
         execmd1.StartInfo.UseShellExecute = False
         execmd1.StartInfo.CreateNoWindow = True
-        execmd1.StartInfo.FileName = "files\part1" 'do any command line tasks must run as admin right click run as admin please
-        execmd1.StartInfo.Arguments = "c:\try\1.wav"
+        execmd1.StartInfo.FileName = "files/part1.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd1.StartInfo.Arguments = "/try/1.wav"
         execmd1.Start()
         execmd1.WaitForExit(1000)
         If Not (execmd1.HasExited) Then
@@ -1676,8 +1676,8 @@ Public Class Form4
         execmd1.Close()
         execmd2.StartInfo.UseShellExecute = False
         execmd2.StartInfo.CreateNoWindow = True
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1_L.WAV"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1_L.WAV"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
@@ -1686,28 +1686,28 @@ Public Class Form4
         execmd2.Close()
         execmd2.StartInfo.UseShellExecute = False
         execmd2.StartInfo.CreateNoWindow = True
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1.wav"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1.wav"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
         End If
         execmd2.Close()
-        Dim result As Boolean = CreateDirectory("C:\try1")
-        If (System.IO.File.Exists("c:\try\1_L.vag")) Then
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_error.vag", True)
+        Dim result As Boolean = CreateDirectory("/try1")
+        If (System.IO.File.Exists("/try/1_L.vag")) Then
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_error.vag", True)
         End If
 
-        If (System.IO.File.Exists("c:\try\1.vag")) Then
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_error.vag", True)
+        If (System.IO.File.Exists("/try/1.vag")) Then
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_error.vag", True)
         End If
         Try
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe", True)
-            DeleteDirectory("C:\try")
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe", True)
+            DeleteDirectory("/try")
 
-            If (System.IO.File.Exists("c:\try1\snd_error.vag")) Then
-                ChDir("c:\try1\")
+            If (System.IO.File.Exists("/try1/snd_error.vag")) Then
+                ChDir("/try1/")
                 execmd1.StartInfo.UseShellExecute = False
                 execmd1.StartInfo.CreateNoWindow = True
                 execmd1.StartInfo.FileName = "rcotool" 'do any command line tasks must run as admin right click run as admin please
@@ -1737,8 +1737,8 @@ Public Class Form4
         ' Create objects for the executable programs.
         execmd1.StartInfo.UseShellExecute = False
         execmd1.StartInfo.CreateNoWindow = True
-        execmd1.StartInfo.FileName = "files\part1" 'do any command line tasks must run as admin right click run as admin please
-        execmd1.StartInfo.Arguments = "c:\try\1.wav"
+        execmd1.StartInfo.FileName = "files/part1.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd1.StartInfo.Arguments = "/try/1.wav"
         execmd1.Start()
         execmd1.WaitForExit(1000)
         If Not (execmd1.HasExited) Then
@@ -1747,8 +1747,8 @@ Public Class Form4
         execmd1.Close()
         execmd2.StartInfo.UseShellExecute = False
         execmd2.StartInfo.CreateNoWindow = True
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1_L.WAV"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1_L.WAV"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
@@ -1757,28 +1757,28 @@ Public Class Form4
         execmd2.Close()
         execmd2.StartInfo.UseShellExecute = False
         execmd2.StartInfo.CreateNoWindow = True
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1.wav"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1.wav"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
         End If
         execmd2.Close()
-        Dim result As Boolean = CreateDirectory("C:\try1")
-        If (System.IO.File.Exists("c:\try\1_L.vag")) Then
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_system_ok.vag", True)
+        Dim result As Boolean = CreateDirectory("/try1")
+        If (System.IO.File.Exists("/try/1_L.vag")) Then
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_system_ok.vag", True)
         End If
 
-        If (System.IO.File.Exists("c:\try\1.vag")) Then
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_system_ok.vag", True)
+        If (System.IO.File.Exists("/try/1.vag")) Then
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_system_ok.vag", True)
         End If
         Try
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe", True)
-            DeleteDirectory("C:\try")
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe", True)
+            DeleteDirectory("/try")
 
-            If (System.IO.File.Exists("c:\try1\snd_system_ok.vag")) Then
-                ChDir("c:\try1\")
+            If (System.IO.File.Exists("/try1/snd_system_ok.vag")) Then
+                ChDir("/try1/")
                 execmd1.StartInfo.UseShellExecute = False
                 execmd1.StartInfo.CreateNoWindow = True
                 execmd1.StartInfo.FileName = "rcotool" 'do any command line tasks must run as admin right click run as admin please
@@ -1809,8 +1809,8 @@ Public Class Form4
         ' Create objects for the executable programs.
         execmd1.StartInfo.UseShellExecute = False
         execmd1.StartInfo.CreateNoWindow = True
-        execmd1.StartInfo.FileName = "files\part1" 'do any command line tasks must run as admin right click run as admin please
-        execmd1.StartInfo.Arguments = "c:\try\1.wav"
+        execmd1.StartInfo.FileName = "files/part1.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd1.StartInfo.Arguments = "/try/1.wav"
         execmd1.Start()
         execmd1.WaitForExit(1000)
         If Not (execmd1.HasExited) Then
@@ -1819,8 +1819,8 @@ Public Class Form4
         execmd1.Close()
         execmd2.StartInfo.UseShellExecute = False
         execmd2.StartInfo.CreateNoWindow = True
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1_L.WAV"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1_L.WAV"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
@@ -1830,29 +1830,29 @@ Public Class Form4
 
         execmd2.StartInfo.UseShellExecute = False
         execmd2.StartInfo.CreateNoWindow = True
-        execmd2.StartInfo.FileName = "files\part2" 'do any command line tasks must run as admin right click run as admin please
-        execmd2.StartInfo.Arguments = "c:\try\1.wav"
+        execmd2.StartInfo.FileName = "files/part2.exe" 'do any command line tasks must run as admin right click run as admin please
+        execmd2.StartInfo.Arguments = "/try/1.wav"
         execmd2.Start()
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
         End If
         execmd2.Close()
-        Dim result As Boolean = CreateDirectory("C:\try1")
-        If (System.IO.File.Exists("c:\try\1_L.vag")) Then
-            System.IO.File.Copy("c:\try\1_L.vag", "c:\try1\snd_system_ng.vag", True)
+        Dim result As Boolean = CreateDirectory("/try1")
+        If (System.IO.File.Exists("/try/1_L.vag")) Then
+            System.IO.File.Copy("/try/1_L.vag", "/try1/snd_system_ng.vag", True)
         End If
 
-        If (System.IO.File.Exists("c:\try\1.vag")) Then
-            System.IO.File.Copy("c:\try\1.vag", "c:\try1\snd_system_ng.vag", True)
+        If (System.IO.File.Exists("/try/1.vag")) Then
+            System.IO.File.Copy("/try/1.vag", "/try1/snd_system_ng.vag", True)
         End If
 
         Try
-            System.IO.File.Copy("files\rcotool.exe", "c:\try1\rcotool.exe", True)
-            DeleteDirectory("C:\try")
+            System.IO.File.Copy("files/rcotool.exe", "/try1/rcotool.exe", True)
+            DeleteDirectory("/try")
 
-            If (System.IO.File.Exists("c:\try1\snd_system_ng.vag")) Then
-                ChDir("c:\try1\")
+            If (System.IO.File.Exists("/try1/snd_system_ng.vag")) Then
+                ChDir("/try1/")
                 execmd1.StartInfo.UseShellExecute = False
                 execmd1.StartInfo.CreateNoWindow = True
                 execmd1.StartInfo.FileName = "rcotool" 'do any command line tasks must run as admin right click run as admin please

@@ -13,8 +13,8 @@ Public Class Form6
     ''' Resolved against the current directory, which is the application folder only outside a
     ''' worker's ChDir window.
     ''' </summary>
-    Dim parta As String = "files\parta.exe"
-    Dim partb As String = "files\partb.exe"
+    Dim parta As String = "files/parta.exe"
+    Dim partb As String = "files/partb.exe"
 
     ''' <summary>
     ''' Returns False instead of throwing when creation fails. A folder that already exists counts
@@ -64,7 +64,7 @@ Public Class Form6
     ''' the next extraction. A failed delete is ignored, and the desktop folder is left alone.
     ''' </summary>
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
-        DeleteDirectory("C:\test")
+        DeleteDirectory("/test")
         Me.Close()
         Form1.Show()
     End Sub
@@ -84,14 +84,14 @@ Public Class Form6
         ofdfile.Filter = "Rco files (*.rco)|*rco"
         ofdfile.RestoreDirectory() = True
         ' Runs before the dialog, so c:\test exists when the copy target is opened.
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         If ofdfile.ShowDialog = DialogResult.OK Then
             Try
                 If Not ofdfile.FileName Is Nothing Then
                     Dim objfilestreamread As New FileStream(ofdfile.FileName, FileMode.Open, FileAccess.Read)
                     ' FileMode.Create replaces any earlier copy, so the file chosen last is the
                     ' one used.
-                    Dim objfilestreamwrite As New FileStream("c:\test\system_plugin.rco", FileMode.Create, FileAccess.ReadWrite)
+                    Dim objfilestreamwrite As New FileStream("/test/system_plugin.rco", FileMode.Create, FileAccess.ReadWrite)
                     objstreamreader = New BinaryReader(objfilestreamread)
                     objstreamwriter = New BinaryWriter(objfilestreamwrite)
                     Dim lndfilelength As Integer
@@ -197,23 +197,23 @@ Public Class Form6
     ''' </summary>
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim pr As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
             ' Only Browse writes this file. Without an earlier Browse, or after Close has deleted
             ' c:\test, the worker only shows the message.
-            If System.IO.File.Exists("c:\test\system_plugin.rco") Then
+            If System.IO.File.Exists("/test/system_plugin.rco") Then
                 ' These copies use relative source paths, so they have to run while the current
                 ' directory is still the application folder, before the ChDir below. The closing
                 ' ChDir in each worker sets it back for the next run. Overwrite True lets repeated
                 ' runs replace the tools.
-                System.IO.File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                System.IO.File.Copy(parta, "c:\test\parta.exe", True)
-                System.IO.File.Copy(partb, "c:\test\partb.exe", True)
+                System.IO.File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                System.IO.File.Copy(parta, "/test/parta.exe", True)
+                System.IO.File.Copy(partb, "/test/partb.exe", True)
                 ' The current directory belongs to the whole process, so until the ChDir at the
                 ' end every relative path in the app points into c:\test. Only one worker runs at
                 ' a time, because this form stays hidden until a worker completes.
-                ChDir("c:\test\")
+                ChDir("/test/")
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 ' Started by bare name, so this depends on the copy of rcotool.exe and on the
@@ -251,8 +251,8 @@ Public Class Form6
                 pr.Close()
                 ' Does nothing when the folder already exists. With overwrite True, a repeated run
                 ' replaces the WAV of the same name.
-                CreateDirectory(dave & "\Extracted Wavs")
-                System.IO.File.Copy("c:\test\1.wav", dave & "\Extracted Wavs\snd_cursor.wav", True)
+                CreateDirectory(dave & "/Extracted Wavs")
+                System.IO.File.Copy("/test/1.wav", dave & "/Extracted Wavs/snd_cursor.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
@@ -269,14 +269,14 @@ Public Class Form6
     ''' </summary>
     Private Sub BackgroundWorker2_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
         Dim pr As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
-            If System.IO.File.Exists("c:\test\system_plugin.rco") Then
-                System.IO.File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                System.IO.File.Copy(parta, "c:\test\parta.exe", True)
-                System.IO.File.Copy(partb, "c:\test\partb.exe", True)
-                ChDir("c:\test\")
+            If System.IO.File.Exists("/test/system_plugin.rco") Then
+                System.IO.File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                System.IO.File.Copy(parta, "/test/parta.exe", True)
+                System.IO.File.Copy(partb, "/test/partb.exe", True)
+                ChDir("/test/")
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -303,8 +303,8 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                CreateDirectory(dave & "\Extracted Wavs")
-                System.IO.File.Copy("c:\test\12.wav", dave & "\Extracted Wavs\snd_decide.wav", True)
+                CreateDirectory(dave & "/Extracted Wavs")
+                System.IO.File.Copy("/test/12.wav", dave & "/Extracted Wavs/snd_decide.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
@@ -320,14 +320,14 @@ Public Class Form6
     ''' </summary>
     Private Sub BackgroundWorker3_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker3.DoWork
         Dim pr As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
-            If System.IO.File.Exists("c:\test\system_plugin.rco") Then
-                System.IO.File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                System.IO.File.Copy(parta, "c:\test\parta.exe", True)
-                System.IO.File.Copy(partb, "c:\test\partb.exe", True)
-                ChDir("c:\test\")
+            If System.IO.File.Exists("/test/system_plugin.rco") Then
+                System.IO.File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                System.IO.File.Copy(parta, "/test/parta.exe", True)
+                System.IO.File.Copy(partb, "/test/partb.exe", True)
+                ChDir("/test/")
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -353,8 +353,8 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                CreateDirectory(dave & "\Extracted Wavs")
-                System.IO.File.Copy("c:\test\123.wav", dave & "\Extracted Wavs\snd_cancel.wav", True)
+                CreateDirectory(dave & "/Extracted Wavs")
+                System.IO.File.Copy("/test/123.wav", dave & "/Extracted Wavs/snd_cancel.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
@@ -371,14 +371,14 @@ Public Class Form6
     ''' </summary>
     Private Sub BackgroundWorker4_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker4.DoWork
         Dim pr As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
-            If System.IO.File.Exists("c:\test\system_plugin.rco") Then
-                System.IO.File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                System.IO.File.Copy(parta, "c:\test\parta.exe", True)
-                System.IO.File.Copy(partb, "c:\test\partb.exe", True)
-                ChDir("c:\test\")
+            If System.IO.File.Exists("/test/system_plugin.rco") Then
+                System.IO.File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                System.IO.File.Copy(parta, "/test/parta.exe", True)
+                System.IO.File.Copy(partb, "/test/partb.exe", True)
+                ChDir("/test/")
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -404,8 +404,8 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                CreateDirectory(dave & "\Extracted Wavs")
-                System.IO.File.Copy("c:\test\1234.wav", dave & "\Extracted Wavs\snd_category_decide.wav", True)
+                CreateDirectory(dave & "/Extracted Wavs")
+                System.IO.File.Copy("/test/1234.wav", dave & "/Extracted Wavs/snd_category_decide.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
@@ -422,14 +422,14 @@ Public Class Form6
     ''' </summary>
     Private Sub BackgroundWorker5_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker5.DoWork
         Dim pr As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
-            If System.IO.File.Exists("c:\test\system_plugin.rco") Then
-                System.IO.File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                System.IO.File.Copy(parta, "c:\test\parta.exe", True)
-                System.IO.File.Copy(partb, "c:\test\partb.exe", True)
-                ChDir("c:\test\")
+            If System.IO.File.Exists("/test/system_plugin.rco") Then
+                System.IO.File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                System.IO.File.Copy(parta, "/test/parta.exe", True)
+                System.IO.File.Copy(partb, "/test/partb.exe", True)
+                ChDir("/test/")
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -455,8 +455,8 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                CreateDirectory(dave & "\Extracted Wavs")
-                System.IO.File.Copy("c:\test\12345.wav", dave & "\Extracted Wavs\snd_option.wav", True)
+                CreateDirectory(dave & "/Extracted Wavs")
+                System.IO.File.Copy("/test/12345.wav", dave & "/Extracted Wavs/snd_option.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
@@ -472,14 +472,14 @@ Public Class Form6
     ''' </summary>
     Private Sub BackgroundWorker6_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker6.DoWork
         Dim pr As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
-            If System.IO.File.Exists("c:\test\system_plugin.rco") Then
-                System.IO.File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                System.IO.File.Copy(parta, "c:\test\parta.exe", True)
-                System.IO.File.Copy(partb, "c:\test\partb.exe", True)
-                ChDir("c:\test\")
+            If System.IO.File.Exists("/test/system_plugin.rco") Then
+                System.IO.File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                System.IO.File.Copy(parta, "/test/parta.exe", True)
+                System.IO.File.Copy(partb, "/test/partb.exe", True)
+                ChDir("/test/")
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -505,8 +505,8 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                CreateDirectory(dave & "\Extracted Wavs")
-                System.IO.File.Copy("c:\test\123456.wav", dave & "\Extracted Wavs\snd_error.wav", True)
+                CreateDirectory(dave & "/Extracted Wavs")
+                System.IO.File.Copy("/test/123456.wav", dave & "/Extracted Wavs/snd_error.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
@@ -522,14 +522,14 @@ Public Class Form6
     ''' </summary>
     Private Sub BackgroundWorker7_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker7.DoWork
         Dim pr As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
-            If System.IO.File.Exists("c:\test\system_plugin.rco") Then
-                System.IO.File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                System.IO.File.Copy(parta, "c:\test\parta.exe", True)
-                System.IO.File.Copy(partb, "c:\test\partb.exe", True)
-                ChDir("c:\test\")
+            If System.IO.File.Exists("/test/system_plugin.rco") Then
+                System.IO.File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                System.IO.File.Copy(parta, "/test/parta.exe", True)
+                System.IO.File.Copy(partb, "/test/partb.exe", True)
+                ChDir("/test/")
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -555,8 +555,8 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                CreateDirectory(dave & "\Extracted Wavs")
-                System.IO.File.Copy("c:\test\1234567.wav", dave & "\Extracted Wavs\snd_system_ok.wav", True)
+                CreateDirectory(dave & "/Extracted Wavs")
+                System.IO.File.Copy("/test/1234567.wav", dave & "/Extracted Wavs/snd_system_ok.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
@@ -572,14 +572,14 @@ Public Class Form6
     ''' </summary>
     Private Sub BackgroundWorker8_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker8.DoWork
         Dim pr As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
 
-            If System.IO.File.Exists("c:\test\system_plugin.rco") Then
-                System.IO.File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                System.IO.File.Copy(parta, "c:\test\parta.exe", True)
-                System.IO.File.Copy(partb, "c:\test\partb.exe", True)
-                ChDir("c:\test\")
+            If System.IO.File.Exists("/test/system_plugin.rco") Then
+                System.IO.File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                System.IO.File.Copy(parta, "/test/parta.exe", True)
+                System.IO.File.Copy(partb, "/test/partb.exe", True)
+                ChDir("/test/")
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -605,8 +605,8 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                CreateDirectory(dave & "\Extracted Wavs")
-                System.IO.File.Copy("c:\test\12345678.wav", dave & "\Extracted Wavs\snd_system_ng.wav", True)
+                CreateDirectory(dave & "/Extracted Wavs")
+                System.IO.File.Copy("/test/12345678.wav", dave & "/Extracted Wavs/snd_system_ng.wav", True)
 
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
@@ -625,13 +625,13 @@ Public Class Form6
     ''' </summary>
     Private Sub BackgroundWorker9_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker9.DoWork
         Dim pr As New Process
-        CreateDirectory("C:\test")
+        CreateDirectory("/test")
         Try
-            If System.IO.File.Exists("c:\test\system_plugin.rco") Then
-                System.IO.File.Copy("files\rcotool.exe", "c:\test\rcotool.exe", True)
-                System.IO.File.Copy(parta, "c:\test\parta.exe", True)
-                System.IO.File.Copy(partb, "c:\test\partb.exe", True)
-                ChDir("c:\test\")
+            If System.IO.File.Exists("/test/system_plugin.rco") Then
+                System.IO.File.Copy("files/rcotool.exe", "/test/rcotool.exe", True)
+                System.IO.File.Copy(parta, "/test/parta.exe", True)
+                System.IO.File.Copy(partb, "/test/partb.exe", True)
+                ChDir("/test/")
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -660,8 +660,8 @@ Public Class Form6
                 pr.Close()
                 ' The output folder is created only here. The later copies in this method rely on
                 ' it.
-                CreateDirectory(dave & "\Extracted Wavs")
-                System.IO.File.Copy("c:\test\1.wav", dave & "\Extracted Wavs\snd_cursor.wav", True)
+                CreateDirectory(dave & "/Extracted Wavs")
+                System.IO.File.Copy("/test/1.wav", dave & "/Extracted Wavs/snd_cursor.wav", True)
                 ' pr is reused for every step, and FileName, Arguments, UseShellExecute and
                 ' CreateNoWindow are set again before each Start.
                 pr.StartInfo.UseShellExecute = False
@@ -690,7 +690,7 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                System.IO.File.Copy("c:\test\12.wav", dave & "\Extracted Wavs\snd_decide.wav", True)
+                System.IO.File.Copy("/test/12.wav", dave & "/Extracted Wavs/snd_decide.wav", True)
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -716,7 +716,7 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                System.IO.File.Copy("c:\test\123.wav", dave & "\Extracted Wavs\snd_cancel.wav", True)
+                System.IO.File.Copy("/test/123.wav", dave & "/Extracted Wavs/snd_cancel.wav", True)
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -742,7 +742,7 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                System.IO.File.Copy("c:\test\1234.wav", dave & "\Extracted Wavs\snd_category_decide.wav", True)
+                System.IO.File.Copy("/test/1234.wav", dave & "/Extracted Wavs/snd_category_decide.wav", True)
 
 
                 pr.StartInfo.UseShellExecute = False
@@ -770,7 +770,7 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                System.IO.File.Copy("c:\test\12345.wav", dave & "\Extracted Wavs\snd_option.wav", True)
+                System.IO.File.Copy("/test/12345.wav", dave & "/Extracted Wavs/snd_option.wav", True)
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -796,7 +796,7 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                System.IO.File.Copy("c:\test\123456.wav", dave & "\Extracted Wavs\snd_error.wav", True)
+                System.IO.File.Copy("/test/123456.wav", dave & "/Extracted Wavs/snd_error.wav", True)
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -822,7 +822,7 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                System.IO.File.Copy("c:\test\1234567.wav", dave & "\Extracted Wavs\snd_system_ok.wav", True)
+                System.IO.File.Copy("/test/1234567.wav", dave & "/Extracted Wavs/snd_system_ok.wav", True)
 
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
@@ -849,7 +849,7 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                System.IO.File.Copy("c:\test\12345678.wav", dave & "\Extracted Wavs\snd_system_ng.wav", True)
+                System.IO.File.Copy("/test/12345678.wav", dave & "/Extracted Wavs/snd_system_ng.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
