@@ -110,22 +110,7 @@ Public Class Jobs
     Public Sub ExtractVagWritesEachSoundToTheDesktop()
         Dim rco As String = Path.Combine(Work, "system_plugin.rco")
         IO.File.Copy("files/csprco.txt", rco)
-        Dim folder As String = Path.Combine(Desktop, "Extracted Vags")
-        Person.Act(Sub()
-                       Dim window As New Form3
-                       window.Show()
-                       Person.Picks.Enqueue(rco)
-                       Person.Press(window, "Button9")
-                       For i As Integer = 1 To 8
-                           Person.PressAndWait(window, "Button" & i)
-                           Assert.Equal(i, Directory.GetFiles(folder).Length)
-                       Next
-                       Directory.Delete(folder, True)
-                       Person.PressAndWait(window, "Button11")
-                       window.Close()
-                   End Sub)
-        Dim vags As String() = Directory.GetFiles(folder)
-        Assert.Equal(8, vags.Length)
+        Dim vags As String() = ExtractEach(Function() New Form3, rco, "Extracted Vags")
         Assert.All(vags, Sub(v) Assert.True(Holds(IO.File.ReadAllBytes(rco), IO.File.ReadAllBytes(v))))
     End Sub
 
@@ -158,9 +143,17 @@ Public Class Jobs
     Public Sub ExtractWavWritesEachSoundAsWavToTheDesktop()
         Dim rco As String = Path.Combine(Work, "system_plugin.rco")
         IO.File.Copy("files/asprco.txt", rco)
-        Dim folder As String = Path.Combine(Desktop, "Extracted Wavs")
+        Dim wavs As String() = ExtractEach(Function() New Form6, rco, "Extracted Wavs")
+        ' The template's sounds are 28 samples of silence.
+        Assert.All(wavs, Sub(w) Assert.Equal(New Short(27) {}, Samples(w, 44)))
+    End Sub
+
+    ''' <summary>Browses to the rco, presses each sound button, then the one for all sounds; returns
+    ''' the files that the last left in the Desktop folder.</summary>
+    Private Function ExtractEach(ByVal open As Func(Of Form), ByVal rco As String, ByVal name As String) As String()
+        Dim folder As String = Path.Combine(Desktop, name)
         Person.Act(Sub()
-                       Dim window As New Form6
+                       Dim window As Form = open()
                        window.Show()
                        Person.Picks.Enqueue(rco)
                        Person.Press(window, "Button9")
@@ -170,11 +163,9 @@ Public Class Jobs
                        Next
                        Directory.Delete(folder, True)
                        Person.PressAndWait(window, "Button11")
-                       window.Close()
                    End Sub)
-        Dim wavs As String() = Directory.GetFiles(folder)
-        Assert.Equal(8, wavs.Length)
-        ' The template's sounds are 28 samples of silence.
-        Assert.All(wavs, Sub(w) Assert.Equal(New Short(27) {}, Samples(w, 44)))
-    End Sub
+        Dim files As String() = Directory.GetFiles(folder)
+        Assert.Equal(8, files.Length)
+        Return files
+    End Function
 End Class
