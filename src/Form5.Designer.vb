@@ -40,7 +40,6 @@ Partial Class Form5
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(200, 55)
         Me.Controls.Add(Me.Label1)
-        Me.MaximizeBox = False
         Me.Name = "Form5"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Please wait"
