@@ -2,7 +2,7 @@ Imports System.IO
 
 Public Class Form1
     Dim dave As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
-    Dim sfile As String = Path.GetTempFileName
+    Dim sfile As String = Path.Combine(Path.GetTempPath, Path.GetRandomFileName)
     Dim tfile As String = "files/csprco.txt"
     ''' <summary>
     ''' FileCompare also compares lengths, so this file must be exactly four bytes long for any
@@ -25,8 +25,14 @@ Public Class Form1
         Dim byte1 As Integer
         Dim byte2 As Integer
         ' Open the two files.
-        Dim fs1 As New FileStream(file1, FileMode.Open)
-        Dim fs2 As New FileStream(file2, FileMode.Open)
+        Dim fs1 As New FileStream(file1, FileMode.Open, FileAccess.Read)
+        Dim fs2 As FileStream
+        Try
+            fs2 = New FileStream(file2, FileMode.Open, FileAccess.Read)
+        Catch
+            fs1.Close()
+            Throw
+        End Try
 
         ' Check the file sizes. If they are not the same, the files 
         ' are not the same.
@@ -115,8 +121,8 @@ Public Class Form1
     Sub ProcessFile(ByVal fileName As String)
         Dim opOne As String
         opOne = IO.Path.GetExtension(fileName)
-        ' The test is case-sensitive, so ".VAG" and every other extension go to the WAV branch.
-        If opOne = ".vag" Then
+        ' The test ignores case, so ".VAG" also goes here; every other extension goes to the WAV branch.
+        If opOne.ToLower = ".vag" Then
             CreateDirectory("/try")
             Dim Proc As New Process
             Try
@@ -164,14 +170,13 @@ Public Class Form1
                 Else
                     MessageBox.Show("Try and drag it in again or im Sorry i can't convert this file")
                 End If
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            Finally
                 ' Must come before DeleteDirectory. Windows will not delete the process's current
                 ' directory, and the relative "files\..." paths need the application folder.
                 ChDir(My.Application.Info.DirectoryPath)
                 DeleteDirectory("/try")
-            Catch ex As Exception
-                MessageBox.Show(ex.Message)
-            Finally
-
             End Try
         Else
 
@@ -255,6 +260,10 @@ Public Class Form1
                         part1.WaitForExit(1000)
                         If Not part1.HasExited Then
                             part1.Kill()
+                            ' A converter cut off at its limit may have written only part of its
+                            ' output; it is waited for, and that output dropped.
+                            part1.WaitForExit()
+                            IO.File.Delete("/try/1_L.WAV")
                         End If
                         part1.Close()
 
@@ -268,6 +277,8 @@ Public Class Form1
                         part2.WaitForExit(1000)
                         If Not part2.HasExited Then
                             part2.Kill()
+                            part2.WaitForExit()
+                            IO.File.Delete("/try/1_L.vag")
                         End If
                         part2.Close()
 
@@ -279,6 +290,8 @@ Public Class Form1
                         part2.WaitForExit(1000)
                         If Not part2.HasExited Then
                             part2.Kill()
+                            part2.WaitForExit()
+                            IO.File.Delete("/try/1.vag")
                         End If
                         part2.Close()
                         ' 1_L.vag is used in preference to 1.vag when both exist. File.Copy
@@ -298,11 +311,10 @@ Public Class Form1
                 Else
                     MessageBox.Show("This is not a valid wav file")
                 End If
-                DeleteDirectory("/try")
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             Finally
-
+                DeleteDirectory("/try")
             End Try
         End If
 

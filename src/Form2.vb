@@ -28,10 +28,16 @@ Public Class Form2
             Return True
         End If
 
-        ' This FileStream constructor opens for read and write. Both files must therefore be
-        ' writable and not held open by another stream.
-        Dim fs1 As FileStream = New FileStream(file1, FileMode.Open)
-        Dim fs2 As FileStream = New FileStream(file2, FileMode.Open)
+        ' Both files are opened for reading only, so neither needs to be writable. When the
+        ' second cannot be opened, the first is closed before the error goes to the caller.
+        Dim fs1 As FileStream = New FileStream(file1, FileMode.Open, FileAccess.Read)
+        Dim fs2 As FileStream
+        Try
+            fs2 = New FileStream(file2, FileMode.Open, FileAccess.Read)
+        Catch
+            fs1.Close()
+            Throw
+        End Try
 
         ' Different lengths end the test early, so the byte loop below runs only on same-length
         ' files.
@@ -299,6 +305,8 @@ Public Class Form2
                     End Try
                 Else
                     MessageBox.Show("This is not a valid wav file")
+                    DeleteDirectory("/try")
+                    Exit Sub
                 End If
 
                 ' The form is hidden until RunWorkerCompleted calls Me.Show.
@@ -366,6 +374,10 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            ' A tool cut off at its limit may have written only part of its output; it is
+            ' waited for, and that output dropped.
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         ' Close releases the finished process so the same object can be started again below.
         rcoprocess.Close()
@@ -380,6 +392,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         rcoprocess.Close()
 
@@ -392,6 +406,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         rcoprocess.Close()
 
@@ -402,7 +418,7 @@ Public Class Form2
 
         ' For a VAG pick there is no 1.wav, so unless 1_L.vag exists the picked clip itself
         ' (1.vag) is used. This copy is outside the Try, so if neither file exists the exception
-        ' goes to RunWorkerCompleted, which only closes Form5 and shows this form.
+        ' goes to RunWorkerCompleted, which closes Form5, shows this form and then the error.
         If System.IO.File.Exists("/try/1_L.vag") Then
             ' The file name without .vag must match the last argument passed to rcotool below.
             System.IO.File.Copy("/try/1_L.vag", "/try1/snd_cursor.vag")
@@ -432,10 +448,15 @@ Public Class Form2
             ' rcotool reads snd_cursor.vag from the working directory and changes
             ' system_plugin.rco in place.
             rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_cursor")
+            ' The rco is kept aside first, so that it can be put back if rcotool is cut off
+            ' while it rewrites it.
+            System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
             rcoprocess.Start()
             rcoprocess.WaitForExit(1000)
             If Not rcoprocess.HasExited Then
                 rcoprocess.Kill()
+                rcoprocess.WaitForExit()
+                System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
             End If
             rcoprocess.Close()
             ' The working directory goes back to the application folder so that the relative
@@ -453,6 +474,7 @@ Public Class Form2
             If System.IO.File.Exists("/try1/rcotool.exe") Then
                 System.IO.File.Delete("/try1/rcotool.exe")
             End If
+            System.IO.File.Delete("/try1/system_plugin.bak")
         Catch ex As Exception
             ' Errors inside the Try are shown here, and RunWorkerCompleted still shows the form
             ' afterwards.
@@ -467,6 +489,7 @@ Public Class Form2
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         Form5.Close()
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
     ''' <summary>
@@ -603,6 +626,8 @@ Public Class Form2
                     End Try
                 Else
                     MessageBox.Show("This is not a valid wav file")
+                    DeleteDirectory("/try")
+                    Exit Sub
                 End If
 
                 Form5.Show()
@@ -655,6 +680,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         rcoprocess.Close()
 
@@ -666,6 +693,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         rcoprocess.Close()
 
@@ -678,6 +707,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         rcoprocess.Close()
 
@@ -702,10 +733,13 @@ Public Class Form2
             rcoprocess.StartInfo.CreateNoWindow = True
             rcoprocess.StartInfo.FileName = "rcotool"
             rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_decide")
+            System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
             rcoprocess.Start()
             rcoprocess.WaitForExit(1000)
             If Not rcoprocess.HasExited Then
                 rcoprocess.Kill()
+                rcoprocess.WaitForExit()
+                System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
             End If
             rcoprocess.Close()
             ChDir(My.Application.Info.DirectoryPath)
@@ -717,6 +751,7 @@ Public Class Form2
             If System.IO.File.Exists("/try1/rcotool.exe") Then
                 System.IO.File.Delete("/try1/rcotool.exe")
             End If
+            System.IO.File.Delete("/try1/system_plugin.bak")
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -725,6 +760,7 @@ Public Class Form2
     Private Sub BackgroundWorker2_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
         Form5.Close()
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
     ''' <summary>
@@ -861,6 +897,8 @@ Public Class Form2
                     End Try
                 Else
                     MessageBox.Show("This is not a valid wav file")
+                    DeleteDirectory("/try")
+                    Exit Sub
                 End If
 
                 Form5.Show()
@@ -913,6 +951,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         rcoprocess.Close()
 
@@ -924,6 +964,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         rcoprocess.Close()
 
@@ -936,6 +978,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         rcoprocess.Close()
 
@@ -960,10 +1004,13 @@ Public Class Form2
             rcoprocess.StartInfo.CreateNoWindow = True
             rcoprocess.StartInfo.FileName = "rcotool"
             rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_cancel")
+            System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
             rcoprocess.Start()
             rcoprocess.WaitForExit(1000)
             If Not rcoprocess.HasExited Then
                 rcoprocess.Kill()
+                rcoprocess.WaitForExit()
+                System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
             End If
             rcoprocess.Close()
             ChDir(My.Application.Info.DirectoryPath)
@@ -975,6 +1022,7 @@ Public Class Form2
             If System.IO.File.Exists("/try1/rcotool.exe") Then
                 System.IO.File.Delete("/try1/rcotool.exe")
             End If
+            System.IO.File.Delete("/try1/system_plugin.bak")
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -983,6 +1031,7 @@ Public Class Form2
     Private Sub BackgroundWorker3_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker3.RunWorkerCompleted
         Form5.Close()
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
     ''' <summary>
@@ -1119,6 +1168,8 @@ Public Class Form2
                     End Try
                 Else
                     MessageBox.Show("This is not a valid wav file")
+                    DeleteDirectory("/try")
+                    Exit Sub
                 End If
 
                 Form5.Show()
@@ -1172,6 +1223,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         rcoprocess.Close()
 
@@ -1183,6 +1236,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         rcoprocess.Close()
 
@@ -1195,6 +1250,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         rcoprocess.Close()
 
@@ -1220,10 +1277,13 @@ Public Class Form2
             rcoprocess.StartInfo.CreateNoWindow = True
             rcoprocess.StartInfo.FileName = "rcotool"
             rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_category_decide")
+            System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
             rcoprocess.Start()
             rcoprocess.WaitForExit(1000)
             If Not rcoprocess.HasExited Then
                 rcoprocess.Kill()
+                rcoprocess.WaitForExit()
+                System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
             End If
             rcoprocess.Close()
             ChDir(My.Application.Info.DirectoryPath)
@@ -1235,6 +1295,7 @@ Public Class Form2
             If System.IO.File.Exists("/try1/rcotool.exe") Then
                 System.IO.File.Delete("/try1/rcotool.exe")
             End If
+            System.IO.File.Delete("/try1/system_plugin.bak")
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -1243,6 +1304,7 @@ Public Class Form2
     Private Sub BackgroundWorker4_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker4.RunWorkerCompleted
         Form5.Close()
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
     ''' <summary>
@@ -1379,6 +1441,8 @@ Public Class Form2
                     End Try
                 Else
                     MessageBox.Show("This is not a valid wav file")
+                    DeleteDirectory("/try")
+                    Exit Sub
                 End If
 
                 Form5.Show()
@@ -1430,6 +1494,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         rcoprocess.Close()
 
@@ -1441,6 +1507,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         rcoprocess.Close()
 
@@ -1453,6 +1521,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         rcoprocess.Close()
 
@@ -1477,10 +1547,13 @@ Public Class Form2
             rcoprocess.StartInfo.CreateNoWindow = True
             rcoprocess.StartInfo.FileName = "rcotool"
             rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_option")
+            System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
             rcoprocess.Start()
             rcoprocess.WaitForExit(1000)
             If Not rcoprocess.HasExited Then
                 rcoprocess.Kill()
+                rcoprocess.WaitForExit()
+                System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
             End If
             rcoprocess.Close()
             ChDir(My.Application.Info.DirectoryPath)
@@ -1492,6 +1565,7 @@ Public Class Form2
             If System.IO.File.Exists("/try1/rcotool.exe") Then
                 System.IO.File.Delete("/try1/rcotool.exe")
             End If
+            System.IO.File.Delete("/try1/system_plugin.bak")
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -1500,6 +1574,7 @@ Public Class Form2
     Private Sub BackgroundWorker5_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker5.RunWorkerCompleted
         Form5.Close()
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
     ''' <summary>
@@ -1636,6 +1711,8 @@ Public Class Form2
                     End Try
                 Else
                     MessageBox.Show("This is not a valid wav file")
+                    DeleteDirectory("/try")
+                    Exit Sub
                 End If
 
                 Form5.Show()
@@ -1687,6 +1764,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         rcoprocess.Close()
 
@@ -1698,6 +1777,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         rcoprocess.Close()
 
@@ -1710,6 +1791,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         rcoprocess.Close()
 
@@ -1734,10 +1817,13 @@ Public Class Form2
             rcoprocess.StartInfo.CreateNoWindow = True
             rcoprocess.StartInfo.FileName = "rcotool"
             rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_error")
+            System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
             rcoprocess.Start()
             rcoprocess.WaitForExit(1000)
             If Not rcoprocess.HasExited Then
                 rcoprocess.Kill()
+                rcoprocess.WaitForExit()
+                System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
             End If
             rcoprocess.Close()
             ChDir(My.Application.Info.DirectoryPath)
@@ -1749,6 +1835,7 @@ Public Class Form2
             If System.IO.File.Exists("/try1/rcotool.exe") Then
                 System.IO.File.Delete("/try1/rcotool.exe")
             End If
+            System.IO.File.Delete("/try1/system_plugin.bak")
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -1757,6 +1844,7 @@ Public Class Form2
     Private Sub BackgroundWorker6_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker6.RunWorkerCompleted
         Form5.Close()
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
     ''' <summary>
@@ -1893,6 +1981,8 @@ Public Class Form2
                     End Try
                 Else
                     MessageBox.Show("This is not a valid wav file")
+                    DeleteDirectory("/try")
+                    Exit Sub
                 End If
 
                 Form5.Show()
@@ -1945,6 +2035,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         rcoprocess.Close()
 
@@ -1956,6 +2048,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         rcoprocess.Close()
 
@@ -1968,6 +2062,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         rcoprocess.Close()
 
@@ -1992,10 +2088,13 @@ Public Class Form2
             rcoprocess.StartInfo.CreateNoWindow = True
             rcoprocess.StartInfo.FileName = "rcotool"
             rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_system_ok")
+            System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
             rcoprocess.Start()
             rcoprocess.WaitForExit(1000)
             If Not rcoprocess.HasExited Then
                 rcoprocess.Kill()
+                rcoprocess.WaitForExit()
+                System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
             End If
             rcoprocess.Close()
             ChDir(My.Application.Info.DirectoryPath)
@@ -2007,6 +2106,7 @@ Public Class Form2
             If System.IO.File.Exists("/try1/rcotool.exe") Then
                 System.IO.File.Delete("/try1/rcotool.exe")
             End If
+            System.IO.File.Delete("/try1/system_plugin.bak")
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -2015,6 +2115,7 @@ Public Class Form2
     Private Sub BackgroundWorker7_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker7.RunWorkerCompleted
         Form5.Close()
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
     ''' <summary>
@@ -2151,6 +2252,8 @@ Public Class Form2
                     End Try
                 Else
                     MessageBox.Show("This is not a valid wav file")
+                    DeleteDirectory("/try")
+                    Exit Sub
                 End If
 
                 Form5.Show()
@@ -2203,6 +2306,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         rcoprocess.Close()
 
@@ -2214,6 +2319,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         rcoprocess.Close()
 
@@ -2226,6 +2333,8 @@ Public Class Form2
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
             rcoprocess.Kill()
+            rcoprocess.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         rcoprocess.Close()
 
@@ -2250,10 +2359,13 @@ Public Class Form2
             rcoprocess.StartInfo.CreateNoWindow = True
             rcoprocess.StartInfo.FileName = "rcotool"
             rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_system_ng")
+            System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
             rcoprocess.Start()
             rcoprocess.WaitForExit(1000)
             If Not rcoprocess.HasExited Then
                 rcoprocess.Kill()
+                rcoprocess.WaitForExit()
+                System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
             End If
             rcoprocess.Close()
             ChDir(My.Application.Info.DirectoryPath)
@@ -2265,6 +2377,7 @@ Public Class Form2
             If System.IO.File.Exists("/try1/rcotool.exe") Then
                 System.IO.File.Delete("/try1/rcotool.exe")
             End If
+            System.IO.File.Delete("/try1/system_plugin.bak")
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -2274,6 +2387,7 @@ Public Class Form2
 
         Form5.Close()
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
 
     End Sub
 

@@ -6,10 +6,9 @@ Imports System.Runtime.InteropServices
 Public Class Form3
     Dim dave As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) ' find the desktop folder
     ''' <summary>
-    ''' GetTempFileName creates an empty file on disk each time the form is constructed, not just a
-    ''' name.
+    ''' Only a name in the temporary folder; no file is created for it.
     ''' </summary>
-    Dim sfile As String = System.IO.Path.GetTempFileName
+    Dim sfile As String = System.IO.Path.Combine(System.IO.Path.GetTempPath, System.IO.Path.GetRandomFileName)
     Dim tfile As String = "files/csprco.txt"
     Dim check As String = "files/1234.txt"
     Dim start As String = "files/sfile.bin"
@@ -104,8 +103,8 @@ Public Class Form3
 
         ' If directory or files within it are marked as read only, delete will fail.
         Try
-            ' True makes the delete recursive, so all files and subfolders go with the folder.
-            MyDir.Delete(True)
+            ' False keeps the delete from recursing, so a folder that still holds anything stays.
+            MyDir.Delete(False)
             Return True
 
         Catch
@@ -118,6 +117,12 @@ Public Class Form3
         ' This removes the working copy of the resource file, rcotool.exe and the .vag files left
         ' in C:\test. The Extracted Vags folder on the desktop is kept. A failed delete only shows
         ' in the return value, which is ignored here.
+        ' Only the files this form places there are removed, and then the folder if nothing else
+        ' is left in it, so files of the user's own in a folder of that name stay.
+        For Each placed As String In New String() {"system_plugin.rco", "rcotool.exe", "snd_cursor.vag", "snd_decide.vag", _
+            "snd_cancel.vag", "snd_category_decide.vag", "snd_option.vag", "snd_error.vag", "snd_system_ok.vag", "snd_system_ng.vag"}
+            If File.Exists("/test/" & placed) Then File.Delete("/test/" & placed)
+        Next
         DeleteDirectory("/test")
         Me.Close()
         Form1.Show()
@@ -256,6 +261,9 @@ Public Class Form3
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_cursor"
+                ' A sound left by an earlier run is removed first, so that only what rcotool writes now
+                ' is copied out.
+                File.Delete("/test/snd_cursor.vag")
                 vpk.Start()
                 ' The tool gets at most one second. If it is still running it is killed, no .vag
                 ' may exist, and the File.Copy below then throws into the Catch.
@@ -308,6 +316,7 @@ Public Class Form3
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_decide"
+                File.Delete("/test/snd_decide.vag")
                 vpk.Start()
                 vpk.WaitForExit(1000)
 
@@ -350,6 +359,7 @@ Public Class Form3
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_cancel"
+                File.Delete("/test/snd_cancel.vag")
                 vpk.Start()
                 vpk.WaitForExit(1000)
 
@@ -392,6 +402,7 @@ Public Class Form3
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_category_decide"
+                File.Delete("/test/snd_category_decide.vag")
                 vpk.Start()
                 vpk.WaitForExit(1000)
 
@@ -434,6 +445,7 @@ Public Class Form3
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_option"
+                File.Delete("/test/snd_option.vag")
                 vpk.Start()
                 vpk.WaitForExit(1000)
 
@@ -476,6 +488,7 @@ Public Class Form3
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_error"
+                File.Delete("/test/snd_error.vag")
                 vpk.Start()
                 vpk.WaitForExit(1000)
 
@@ -516,6 +529,7 @@ Public Class Form3
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_system_ok"
+                File.Delete("/test/snd_system_ok.vag")
                 vpk.Start()
                 vpk.WaitForExit(1000)
 
@@ -557,6 +571,7 @@ Public Class Form3
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_system_ng"
+                File.Delete("/test/snd_system_ng.vag")
                 vpk.Start()
                 vpk.WaitForExit(1000)
 
@@ -602,6 +617,7 @@ Public Class Form3
                 ' The sounds are extracted in the same order as the single-sound buttons, each
                 ' with the same one-second limit.
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_cursor"
+                File.Delete("/test/snd_cursor.vag")
                 vpk.Start()
                 vpk.WaitForExit(1000)
 
@@ -620,6 +636,7 @@ Public Class Form3
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_decide"
+                File.Delete("/test/snd_decide.vag")
                 vpk.Start()
                 vpk.WaitForExit(1000)
 
@@ -633,6 +650,7 @@ Public Class Form3
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_cancel"
+                File.Delete("/test/snd_cancel.vag")
                 vpk.Start()
                 vpk.WaitForExit(1000)
 
@@ -646,6 +664,7 @@ Public Class Form3
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_category_decide"
+                File.Delete("/test/snd_category_decide.vag")
                 vpk.Start()
                 vpk.WaitForExit(1000)
 
@@ -659,6 +678,7 @@ Public Class Form3
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_option"
+                File.Delete("/test/snd_option.vag")
                 vpk.Start()
                 vpk.WaitForExit(1000)
 
@@ -672,6 +692,7 @@ Public Class Form3
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_error"
+                File.Delete("/test/snd_error.vag")
                 vpk.Start()
                 vpk.WaitForExit(1000)
 
@@ -685,6 +706,7 @@ Public Class Form3
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_system_ok"
+                File.Delete("/test/snd_system_ok.vag")
                 vpk.Start()
                 vpk.WaitForExit(1000)
 
@@ -698,6 +720,7 @@ Public Class Form3
                 vpk.StartInfo.CreateNoWindow = True
                 vpk.StartInfo.FileName = "rcotool"
                 vpk.StartInfo.Arguments = "-g system_plugin.rco snd_system_ng"
+                File.Delete("/test/snd_system_ng.vag")
                 vpk.Start()
                 vpk.WaitForExit(1000)
 

@@ -4,7 +4,7 @@ Public Class Form4
     'set variables
     Dim dave As String = System.Environment.GetFolderPath( _
     System.Environment.SpecialFolder.Desktop)
-    Dim sfile As String = IO.Path.GetTempFileName
+    Dim sfile As String = IO.Path.Combine(IO.Path.GetTempPath, IO.Path.GetRandomFileName)
     Dim tfile As String = "files/csprco.txt"
     ''' <summary>
     ''' Reference bytes for the header tests in the sound buttons. The path is relative to the
@@ -28,8 +28,14 @@ Public Class Form4
         End If
 
         'open both files
-        Dim fs1 As IO.FileStream = New IO.FileStream(file1, IO.FileMode.Open)
-        Dim fs2 As IO.FileStream = New IO.FileStream(file2, IO.FileMode.Open)
+        Dim fs1 As IO.FileStream = New IO.FileStream(file1, IO.FileMode.Open, IO.FileAccess.Read)
+        Dim fs2 As IO.FileStream
+        Try
+            fs2 = New IO.FileStream(file2, IO.FileMode.Open, IO.FileAccess.Read)
+        Catch
+            fs1.Close()
+            Throw
+        End Try
 
         'check file length
         If fs1.Length <> fs2.Length Then
@@ -249,9 +255,7 @@ Public Class Form4
                         gggv.Close()
                         vvvc.Close()
                     End If
-                    ' When neither offset matched, 1.wav is not written, yet the form is still
-                    ' hidden and the worker still started below. rcotool then runs only if an
-                    ' snd_cursor.vag is already in c:\try1.
+                    ' When neither offset matched, the file is refused and no worker starts.
                     If FileCompare("/try/123.bin", check) = True Then
                         Try
                             If Not (ofd.FileName Is Nothing) Then
@@ -278,6 +282,10 @@ Public Class Form4
                             End If
                         Finally
                         End Try
+                    Else
+                        MessageBox.Show("This is not a valid wav file")
+                        DeleteDirectory("/try")
+                        Exit Sub
                     End If
                     ' Form5 is shown and this form hidden before the worker starts;
                     ' RunWorkerCompleted undoes both.
@@ -412,11 +420,13 @@ Public Class Form4
                             End If
                         Finally
                         End Try
+                    Else
+                        MessageBox.Show("This is not a valid wav file")
+                        DeleteDirectory("/try")
+                        Exit Sub
                     End If
                     Form5.Show()
                     Me.Hide()
-                    ' The worker starts even when neither test matched; rcotool then runs only if
-                    ' snd_decide.vag is already in c:\try1.
                     BackgroundWorker2.RunWorkerAsync()
 
                 End If
@@ -540,11 +550,13 @@ Public Class Form4
                             End If
                         Finally
                         End Try
+                    Else
+                        MessageBox.Show("This is not a valid wav file")
+                        DeleteDirectory("/try")
+                        Exit Sub
                     End If
                     Form5.Show()
                     Me.Hide()
-                    ' The worker starts even when neither test matched; rcotool then runs only if
-                    ' snd_cancel.vag is already in c:\try1.
                     BackgroundWorker3.RunWorkerAsync()
 
                 End If
@@ -668,6 +680,10 @@ Public Class Form4
                             End If
                         Finally
                         End Try
+                    Else
+                        MessageBox.Show("This is not a valid wav file")
+                        DeleteDirectory("/try")
+                        Exit Sub
                     End If
                     Form5.Show()
                     Me.Hide()
@@ -795,6 +811,10 @@ Public Class Form4
                             End If
                         Finally
                         End Try
+                    Else
+                        MessageBox.Show("This is not a valid wav file")
+                        DeleteDirectory("/try")
+                        Exit Sub
                     End If
                     Form5.Show()
                     Me.Hide()
@@ -921,6 +941,10 @@ Public Class Form4
                             End If
                         Finally
                         End Try
+                    Else
+                        MessageBox.Show("This is not a valid wav file")
+                        DeleteDirectory("/try")
+                        Exit Sub
                     End If
                     Form5.Show()
                     Me.Hide()
@@ -1047,6 +1071,10 @@ Public Class Form4
                             End If
                         Finally
                         End Try
+                    Else
+                        MessageBox.Show("This is not a valid wav file")
+                        DeleteDirectory("/try")
+                        Exit Sub
                     End If
                     Form5.Show()
                     Me.Hide()
@@ -1173,6 +1201,10 @@ Public Class Form4
                             End If
                         Finally
                         End Try
+                    Else
+                        MessageBox.Show("This is not a valid wav file")
+                        DeleteDirectory("/try")
+                        Exit Sub
                     End If
                     Form5.Show()
                     Me.Hide()
@@ -1276,12 +1308,14 @@ Public Class Form4
         ' the exception ends DoWork and reaches RunWorkerCompleted as e.Error, and the ChDir at
         ' the end is not reached; the directory has not been changed yet at that point.
         execmd1.Start()
-        ' Every external step gets at most 1000 ms and is then killed if still running. Whatever
-        ' it has written by then is all that later steps see, so a long sound or a slow machine
-        ' can leave no .vag, and then nothing is replaced.
+        ' Every external step gets at most 1000 ms and is then killed if still running, and what
+        ' it has written by then is dropped, so a long sound or a slow machine can leave no .vag,
+        ' and then nothing is replaced.
         execmd1.WaitForExit(1000)
         If Not (execmd1.HasExited) Then
             execmd1.Kill()
+            execmd1.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         execmd1.Close()
         execmd2.StartInfo.UseShellExecute = False
@@ -1294,6 +1328,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         execmd2.Close()
         execmd2.StartInfo.UseShellExecute = False
@@ -1304,6 +1340,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         execmd2.Close()
         ' c:\try1 is made again in case it was removed since the click. DirectoryInfo.Create
@@ -1340,11 +1378,16 @@ Public Class Form4
                 ' The entry name passed after the .rco name equals the base name of the
                 ' snd_cursor.vag placed in this same folder; the two must stay in step.
                 execmd1.StartInfo.Arguments = "-r system_plugin.rco snd_cursor"
+                ' The rco is kept aside first, so that it can be put back if rcotool is cut off
+                ' while it rewrites it.
+                System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
                 execmd1.Start()
                 ' The same one-second limit applies while rcotool rewrites the working .rco.
                 execmd1.WaitForExit(1000)
                 If Not (execmd1.HasExited) Then
                     execmd1.Kill()
+                    execmd1.WaitForExit()
+                    System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
                 End If
                 execmd1.Close()
             End If
@@ -1378,6 +1421,8 @@ Public Class Form4
         execmd1.WaitForExit(1000)
         If Not (execmd1.HasExited) Then
             execmd1.Kill()
+            execmd1.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         execmd1.Close()
         execmd2.StartInfo.UseShellExecute = False
@@ -1388,6 +1433,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         execmd2.Close()
         execmd2.StartInfo.UseShellExecute = False
@@ -1398,6 +1445,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         execmd2.Close()
         Dim result As Boolean = CreateDirectory("/try1")
@@ -1422,10 +1471,13 @@ Public Class Form4
                 execmd1.StartInfo.FileName = "rcotool" 'do any command line tasks must run as admin right click run as admin please
                 ' The entry name must equal the base name of the snd_decide.vag placed in c:\try1.
                 execmd1.StartInfo.Arguments = "-r system_plugin.rco snd_decide"
+                System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
                 execmd1.Start()
                 execmd1.WaitForExit(1000)
                 If Not (execmd1.HasExited) Then
                     execmd1.Kill()
+                    execmd1.WaitForExit()
+                    System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
                 End If
                 execmd1.Close()
             End If
@@ -1454,6 +1506,8 @@ Public Class Form4
         execmd1.WaitForExit(1000)
         If Not (execmd1.HasExited) Then
             execmd1.Kill()
+            execmd1.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         execmd1.Close()
         execmd2.StartInfo.UseShellExecute = False
@@ -1464,6 +1518,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         execmd2.Close()
         execmd2.StartInfo.UseShellExecute = False
@@ -1474,6 +1530,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         execmd2.Close()
         Dim result As Boolean = CreateDirectory("/try1")
@@ -1498,10 +1556,13 @@ Public Class Form4
                 execmd1.StartInfo.FileName = "rcotool" 'do any command line tasks must run as admin right click run as admin please
                 ' The entry name must equal the base name of the snd_cancel.vag placed in c:\try1.
                 execmd1.StartInfo.Arguments = "-r system_plugin.rco snd_cancel"
+                System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
                 execmd1.Start()
                 execmd1.WaitForExit(1000)
                 If Not (execmd1.HasExited) Then
                     execmd1.Kill()
+                    execmd1.WaitForExit()
+                    System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
                 End If
                 execmd1.Close()
             End If
@@ -1528,6 +1589,8 @@ Public Class Form4
         execmd1.WaitForExit(1000)
         If Not (execmd1.HasExited) Then
             execmd1.Kill()
+            execmd1.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         execmd1.Close()
         execmd2.StartInfo.UseShellExecute = False
@@ -1538,6 +1601,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         execmd2.Close()
         execmd2.StartInfo.UseShellExecute = False
@@ -1548,6 +1613,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         execmd2.Close()
         Dim result As Boolean = CreateDirectory("/try1")
@@ -1571,10 +1638,13 @@ Public Class Form4
                 ' The entry name must equal the base name of the snd_category_decide.vag placed in
                 ' c:\try1.
                 execmd1.StartInfo.Arguments = "-r system_plugin.rco snd_category_decide"
+                System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
                 execmd1.Start()
                 execmd1.WaitForExit(1000)
                 If Not (execmd1.HasExited) Then
                     execmd1.Kill()
+                    execmd1.WaitForExit()
+                    System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
                 End If
                 execmd1.Close()
             End If
@@ -1601,6 +1671,8 @@ Public Class Form4
         execmd1.WaitForExit(1000)
         If Not (execmd1.HasExited) Then
             execmd1.Kill()
+            execmd1.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         execmd1.Close()
         execmd2.StartInfo.UseShellExecute = False
@@ -1611,6 +1683,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         execmd2.Close()
         execmd2.StartInfo.UseShellExecute = False
@@ -1621,6 +1695,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         execmd2.Close()
         Dim result As Boolean = CreateDirectory("/try1")
@@ -1642,10 +1718,13 @@ Public Class Form4
                 execmd1.StartInfo.FileName = "rcotool" 'do any command line tasks must run as admin right click run as admin please
                 ' The entry name must equal the base name of the snd_option.vag placed in c:\try1.
                 execmd1.StartInfo.Arguments = "-r system_plugin.rco snd_option"
+                System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
                 execmd1.Start()
                 execmd1.WaitForExit(1000)
                 If Not (execmd1.HasExited) Then
                     execmd1.Kill()
+                    execmd1.WaitForExit()
+                    System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
                 End If
                 execmd1.Close()
             End If
@@ -1672,6 +1751,8 @@ Public Class Form4
         execmd1.WaitForExit(1000)
         If Not (execmd1.HasExited) Then
             execmd1.Kill()
+            execmd1.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         execmd1.Close()
         execmd2.StartInfo.UseShellExecute = False
@@ -1682,6 +1763,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         execmd2.Close()
         execmd2.StartInfo.UseShellExecute = False
@@ -1692,6 +1775,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         execmd2.Close()
         Dim result As Boolean = CreateDirectory("/try1")
@@ -1713,10 +1798,13 @@ Public Class Form4
                 execmd1.StartInfo.FileName = "rcotool" 'do any command line tasks must run as admin right click run as admin please
                 ' The entry name must equal the base name of the snd_error.vag placed in c:\try1.
                 execmd1.StartInfo.Arguments = "-r system_plugin.rco snd_error"
+                System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
                 execmd1.Start()
                 execmd1.WaitForExit(1000)
                 If Not (execmd1.HasExited) Then
                     execmd1.Kill()
+                    execmd1.WaitForExit()
+                    System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
                 End If
                 execmd1.Close()
             End If
@@ -1743,6 +1831,8 @@ Public Class Form4
         execmd1.WaitForExit(1000)
         If Not (execmd1.HasExited) Then
             execmd1.Kill()
+            execmd1.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         execmd1.Close()
         execmd2.StartInfo.UseShellExecute = False
@@ -1753,6 +1843,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         execmd2.Close()
         execmd2.StartInfo.UseShellExecute = False
@@ -1763,6 +1855,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         execmd2.Close()
         Dim result As Boolean = CreateDirectory("/try1")
@@ -1785,10 +1879,13 @@ Public Class Form4
                 ' The entry name must equal the base name of the snd_system_ok.vag placed in
                 ' c:\try1.
                 execmd1.StartInfo.Arguments = "-r system_plugin.rco snd_system_ok"
+                System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
                 execmd1.Start()
                 execmd1.WaitForExit(1000)
                 If Not (execmd1.HasExited) Then
                     execmd1.Kill()
+                    execmd1.WaitForExit()
+                    System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
                 End If
                 execmd1.Close()
             End If
@@ -1815,6 +1912,8 @@ Public Class Form4
         execmd1.WaitForExit(1000)
         If Not (execmd1.HasExited) Then
             execmd1.Kill()
+            execmd1.WaitForExit()
+            System.IO.File.Delete("/try/1_L.WAV")
         End If
         execmd1.Close()
         execmd2.StartInfo.UseShellExecute = False
@@ -1825,6 +1924,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1_L.vag")
         End If
         execmd2.Close()
 
@@ -1836,6 +1937,8 @@ Public Class Form4
         execmd2.WaitForExit(1000)
         If Not (execmd2.HasExited) Then
             execmd2.Kill()
+            execmd2.WaitForExit()
+            System.IO.File.Delete("/try/1.vag")
         End If
         execmd2.Close()
         Dim result As Boolean = CreateDirectory("/try1")
@@ -1859,10 +1962,13 @@ Public Class Form4
                 ' The entry name must equal the base name of the snd_system_ng.vag placed in
                 ' c:\try1.
                 execmd1.StartInfo.Arguments = "-r system_plugin.rco snd_system_ng"
+                System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
                 execmd1.Start()
                 execmd1.WaitForExit(1000)
                 If Not (execmd1.HasExited) Then
                     execmd1.Kill()
+                    execmd1.WaitForExit()
+                    System.IO.File.Copy("/try1/system_plugin.bak", "/try1/system_plugin.rco", True)
                 End If
                 execmd1.Close()
             End If
@@ -1876,7 +1982,7 @@ Public Class Form4
 
     ''' <summary>
     ''' Raised on the UI thread once DoWork returns or throws, so the forms can be touched here. It
-    ''' runs the same way in both cases, since e.Error is not read.
+    ''' runs the same way in both cases, and then shows e.Error when DoWork threw.
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         ' Form5 was shown by the button handler just before the worker started; closing it here
@@ -1884,6 +1990,7 @@ Public Class Form4
         Form5.Close()
         ' This form was hidden while the worker ran; it becomes usable again only now.
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
     ''' <summary>
@@ -1893,6 +2000,7 @@ Public Class Form4
     Private Sub BackgroundWorker2_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
         Form5.Close()
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
     ''' <summary>
@@ -1901,6 +2009,7 @@ Public Class Form4
     Private Sub BackgroundWorker3_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker3.RunWorkerCompleted
         Form5.Close()
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
     ''' <summary>
@@ -1909,6 +2018,7 @@ Public Class Form4
     Private Sub BackgroundWorker4_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker4.RunWorkerCompleted
         Form5.Close()
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
     ''' <summary>
@@ -1917,6 +2027,7 @@ Public Class Form4
     Private Sub BackgroundWorker5_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker5.RunWorkerCompleted
         Form5.Close()
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
     ''' <summary>
@@ -1925,6 +2036,7 @@ Public Class Form4
     Private Sub BackgroundWorker6_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker6.RunWorkerCompleted
         Form5.Close()
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
     ''' <summary>
@@ -1933,6 +2045,7 @@ Public Class Form4
     Private Sub BackgroundWorker7_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker7.RunWorkerCompleted
         Form5.Close()
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 
     ''' <summary>
@@ -1941,5 +2054,6 @@ Public Class Form4
     Private Sub BackgroundWorker8_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker8.RunWorkerCompleted
         Form5.Close()
         Me.Show()
+        If e.Error IsNot Nothing Then MessageBox.Show(e.Error.Message)
     End Sub
 End Class

@@ -46,13 +46,13 @@ Public Class Form6
 
 
     ''' <summary>
-    ''' Deletes the folder and everything in it. Returns False when the folder is missing or
-    ''' something inside cannot be removed, and part of the contents may already be gone by then.
+    ''' Deletes the folder when it is empty. Returns False when the folder is missing or
+    ''' something is still inside it, which then stays.
     ''' </summary>
     Function DeleteDirectory(ByVal FullPath As String) As Boolean
         Dim TheDirectory As New DirectoryInfo(FullPath)
         Try
-            TheDirectory.Delete(True)
+            TheDirectory.Delete(False)
             Return True
         Catch
             Return False
@@ -64,6 +64,17 @@ Public Class Form6
     ''' the next extraction. A failed delete is ignored, and the desktop folder is left alone.
     ''' </summary>
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
+        ' Only the files this form places there are removed, and then the folder if nothing else
+        ' is left in it, so files of the user's own in a folder of that name stay.
+        For Each placed As String In New String() {"system_plugin.rco", "rcotool.exe", "parta.exe", "partb.exe", "snd_cursor.vag", _
+            "snd_decide.vag", "snd_cancel.vag", "snd_category_decide.vag", "snd_option.vag", "snd_error.vag", "snd_system_ok.vag", "snd_system_ng.vag"}
+            If System.IO.File.Exists("/test/" & placed) Then System.IO.File.Delete("/test/" & placed)
+        Next
+        For Each number As String In New String() {"1", "12", "123", "1234", "12345", "123456", "1234567", "12345678"}
+            For Each extension As String In New String() {".vag", ".pcm", ".wav"}
+                If System.IO.File.Exists("/test/" & number & extension) Then System.IO.File.Delete("/test/" & number & extension)
+            Next
+        Next
         DeleteDirectory("/test")
         Me.Close()
         Form1.Show()
@@ -220,6 +231,9 @@ Public Class Form6
                 ' ChDir above.
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_cursor"
+                ' A sound left by an earlier run is removed first, so that only what rcotool writes now
+                ' is converted.
+                System.IO.File.Delete("snd_cursor.vag")
                 pr.Start()
                 ' A tool still running after its limit is killed, and its output file may then be
                 ' missing or partial. A missing file makes the next File.Copy throw, and the Catch
@@ -281,6 +295,7 @@ Public Class Form6
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_decide"
+                System.IO.File.Delete("snd_decide.vag")
                 pr.Start()
                 pr.WaitForExit(1000)
                 If pr.HasExited = False Then pr.Kill()
@@ -332,6 +347,7 @@ Public Class Form6
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_cancel"
+                System.IO.File.Delete("snd_cancel.vag")
                 pr.Start()
                 pr.WaitForExit(1000)
                 If pr.HasExited = False Then pr.Kill()
@@ -383,6 +399,7 @@ Public Class Form6
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_category_decide"
+                System.IO.File.Delete("snd_category_decide.vag")
                 pr.Start()
                 pr.WaitForExit(1000)
                 If pr.HasExited = False Then pr.Kill()
@@ -434,6 +451,7 @@ Public Class Form6
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_option"
+                System.IO.File.Delete("snd_option.vag")
                 pr.Start()
                 pr.WaitForExit(1000)
                 If pr.HasExited = False Then pr.Kill()
@@ -484,6 +502,7 @@ Public Class Form6
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_error"
+                System.IO.File.Delete("snd_error.vag")
                 pr.Start()
                 pr.WaitForExit(1000)
                 If pr.HasExited = False Then pr.Kill()
@@ -534,6 +553,7 @@ Public Class Form6
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_system_ok"
+                System.IO.File.Delete("snd_system_ok.vag")
                 pr.Start()
                 pr.WaitForExit(1000)
                 If pr.HasExited = False Then pr.Kill()
@@ -584,6 +604,7 @@ Public Class Form6
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_system_ng"
+                System.IO.File.Delete("snd_system_ng.vag")
                 pr.Start()
                 pr.WaitForExit(1000)
                 If pr.HasExited = False Then pr.Kill()
@@ -636,6 +657,7 @@ Public Class Form6
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_cursor"
+                System.IO.File.Delete("snd_cursor.vag")
                 pr.Start()
                 pr.WaitForExit(1000)
                 If pr.HasExited = False Then pr.Kill()
@@ -668,6 +690,7 @@ Public Class Form6
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_decide"
+                System.IO.File.Delete("snd_decide.vag")
                 pr.Start()
                 pr.WaitForExit(1000)
                 If pr.HasExited = False Then pr.Kill()
@@ -695,6 +718,7 @@ Public Class Form6
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_cancel"
+                System.IO.File.Delete("snd_cancel.vag")
                 pr.Start()
                 pr.WaitForExit(1000)
                 If pr.HasExited = False Then pr.Kill()
@@ -721,6 +745,7 @@ Public Class Form6
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_category_decide"
+                System.IO.File.Delete("snd_category_decide.vag")
                 pr.Start()
                 pr.WaitForExit(1000)
                 If pr.HasExited = False Then pr.Kill()
@@ -749,6 +774,7 @@ Public Class Form6
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_option"
+                System.IO.File.Delete("snd_option.vag")
                 pr.Start()
                 pr.WaitForExit(1000)
                 If pr.HasExited = False Then pr.Kill()
@@ -775,6 +801,7 @@ Public Class Form6
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_error"
+                System.IO.File.Delete("snd_error.vag")
                 pr.Start()
                 pr.WaitForExit(1000)
                 If pr.HasExited = False Then pr.Kill()
@@ -801,6 +828,7 @@ Public Class Form6
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_system_ok"
+                System.IO.File.Delete("snd_system_ok.vag")
                 pr.Start()
                 pr.WaitForExit(1000)
                 If pr.HasExited = False Then pr.Kill()
@@ -828,6 +856,7 @@ Public Class Form6
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
                 pr.StartInfo.Arguments = "-g system_plugin.rco snd_system_ng"
+                System.IO.File.Delete("snd_system_ng.vag")
                 pr.Start()
                 pr.WaitForExit(1000)
                 If pr.HasExited = False Then pr.Kill()

@@ -66,6 +66,17 @@ Public MustInherit Class Bench
         Return file
     End Function
 
+    ''' <summary>Puts a stand-in for the named tool first on PATH: it empties the file of its second
+    ''' argument and then outlasts the program's time limit. Returns the PATH to put back.</summary>
+    Protected Function SlowTool(ByVal name As String) As String
+        Dim tool As String = Path.Combine(Work, name)
+        IO.File.WriteAllText(tool, "#!/bin/sh" & vbLf & ": > ""$2""" & vbLf & "exec sleep 5" & vbLf)
+        Process.Start("chmod", "+x " & tool).WaitForExit()
+        Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", Work & ":" & oldPath)
+        Return oldPath
+    End Function
+
     Protected Shared Function Drop(ByVal file As String) As DragEventArgs
         Return New DragEventArgs(New DataObject(DataFormats.FileDrop, New String() {file}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
     End Function

@@ -94,6 +94,14 @@ Public Class Jobs
                            Person.Picks.Enqueue(If(i < 8, vags(i - 1), MakeWav("song.wav", 2)))
                            Person.PressAndWait(window, "Button" & i)
                        Next
+                       ' rcotool cut off at its time limit leaves the rco as it was.
+                       Dim oldPath As String = SlowTool("rcotool")
+                       Try
+                           Person.Picks.Enqueue(vags(1))
+                           Person.PressAndWait(window, "Button1")
+                       Finally
+                           Environment.SetEnvironmentVariable("PATH", oldPath)
+                       End Try
                        Person.Picks.Enqueue(saved)
                        Person.Press(window, "Button11")
                        Person.Press(window, "Button10")
@@ -129,6 +137,14 @@ Public Class Jobs
                            Person.Picks.Enqueue(If(i < 8, vags(i - 1), MakeWav("new.wav", 1)))
                            Person.PressAndWait(window, "Button" & i)
                        Next
+                       ' rcotool cut off at its time limit leaves the working copy as it was.
+                       Dim oldPath As String = SlowTool("rcotool")
+                       Try
+                           Person.Picks.Enqueue(vags(0))
+                           Person.PressAndWait(window, "Button2")
+                       Finally
+                           Environment.SetEnvironmentVariable("PATH", oldPath)
+                       End Try
                        Person.Picks.Enqueue(saved)
                        Person.Press(window, "Button11")
                        window.Close()
@@ -149,9 +165,12 @@ Public Class Jobs
     End Sub
 
     ''' <summary>Browses to the rco, presses each sound button, then the one for all sounds; returns
-    ''' the files that the last left in the Desktop folder.</summary>
+    ''' the files that the last left in the Desktop folder. Close leaves a file of the user's own in
+    ''' the work folder, and only that.</summary>
     Private Function ExtractEach(ByVal open As Func(Of Form), ByVal rco As String, ByVal name As String) As String()
         Dim folder As String = Path.Combine(Desktop, name)
+        Directory.CreateDirectory("/test")
+        IO.File.WriteAllText("/test/mine.txt", "mine")
         Person.Act(Sub()
                        Dim window As Form = open()
                        window.Show()
@@ -163,7 +182,9 @@ Public Class Jobs
                        Next
                        Directory.Delete(folder, True)
                        Person.PressAndWait(window, "Button11")
+                       Person.Press(window, "Button10")
                    End Sub)
+        Assert.Equal(New String() {"/test/mine.txt"}, Directory.GetFiles("/test"))
         Dim files As String() = Directory.GetFiles(folder)
         Assert.Equal(8, files.Length)
         Return files

@@ -32,6 +32,7 @@ Public Class Rules
                        Dim main As New Form1
                        main.Form1_DragDrop(main, Drop(wav))
                        Assert.True(Person.WaitFor(Function() Person.Messages.Count = 1, 5))
+                       Assert.False(Directory.Exists("/try"))
                        main.Form1_DragDrop(main, Drop(vag))
                        Assert.True(Person.WaitFor(Function() Person.Said("The wav file of this name already exists"), 5))
                    End Sub)
@@ -71,6 +72,10 @@ Public Class Rules
                        Person.Picks.Enqueue(vag)
                        Person.PressAndWait(window, "Button2")
                        Assert.True(Person.Said("Please Select a firmware man"))
+                       Person.Picks.Enqueue(MakeWav("spoilt.wav", 1, tag:="junk"))
+                       Person.Press(window, "Button3")
+                       Assert.True(Person.WaitFor(Function() Person.Said("This is not a valid wav file"), 5))
+                       Assert.True(window.Visible)
                        Person.Press(window, "Button10")
                    End Sub)
         Assert.False(IO.File.Exists(saved))
