@@ -4,7 +4,7 @@ Imports System.Diagnostics.FileVersionInfo
 Imports System.ComponentModel
 Imports System.Runtime.InteropServices
 Public Class Form3
-    Dim dave As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) ' find the desktop folder
+    Dim desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) ' find the desktop folder
     ''' <summary>
     ''' Only a name in the temporary folder; no file is created for it.
     ''' </summary>
@@ -136,8 +136,6 @@ Public Class Form3
 
 
         Dim openFD As OpenFileDialog = New OpenFileDialog
-        Dim vpk As New Process
-        Dim [single] As New Process
 
         openFD.InitialDirectory = "/"
         openFD.Filter = "Rco files (*.rco)|*rco"
@@ -275,10 +273,10 @@ Public Class Form3
                 vpk.Close()
                 ' The destination folder is made on the first sound only. The later copies go into
                 ' the same folder.
-                CreateDirectory((dave) & "/Extracted Vags")
+                CreateDirectory(desktop & "/Extracted Vags")
                 ' The name copied here must match the resource name passed to rcotool above, plus
                 ' ".vag". An existing file on the desktop is replaced.
-                File.Copy("/test/snd_cursor.vag", dave & "/Extracted Vags/snd_cursor.vag", True)
+                File.Copy("/test/snd_cursor.vag", desktop & "/Extracted Vags/snd_cursor.vag", True)
 
 
             Else
@@ -324,8 +322,8 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                CreateDirectory((dave) & "/Extracted Vags")
-                File.Copy("/test/snd_decide.vag", dave & "/Extracted Vags/snd_decide.vag", True)
+                CreateDirectory(desktop & "/Extracted Vags")
+                File.Copy("/test/snd_decide.vag", desktop & "/Extracted Vags/snd_decide.vag", True)
 
 
             Else
@@ -367,8 +365,8 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                CreateDirectory((dave) & "/Extracted Vags")
-                File.Copy("/test/snd_cancel.vag", dave & "/Extracted Vags/snd_cancel.vag", True)
+                CreateDirectory(desktop & "/Extracted Vags")
+                File.Copy("/test/snd_cancel.vag", desktop & "/Extracted Vags/snd_cancel.vag", True)
 
 
             Else
@@ -410,8 +408,8 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                CreateDirectory((dave) & "/Extracted Vags")
-                File.Copy("/test/snd_category_decide.vag", dave & "/Extracted Vags/snd_category_decide.vag", True)
+                CreateDirectory(desktop & "/Extracted Vags")
+                File.Copy("/test/snd_category_decide.vag", desktop & "/Extracted Vags/snd_category_decide.vag", True)
 
 
             Else
@@ -453,8 +451,8 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                CreateDirectory((dave) & "/Extracted Vags")
-                File.Copy("/test/snd_option.vag", dave & "/Extracted Vags/snd_option.vag", True)
+                CreateDirectory(desktop & "/Extracted Vags")
+                File.Copy("/test/snd_option.vag", desktop & "/Extracted Vags/snd_option.vag", True)
 
 
             Else
@@ -496,8 +494,8 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                CreateDirectory((dave) & "/Extracted Vags")
-                File.Copy("/test/snd_error.vag", dave & "/Extracted Vags/snd_error.vag", True)
+                CreateDirectory(desktop & "/Extracted Vags")
+                File.Copy("/test/snd_error.vag", desktop & "/Extracted Vags/snd_error.vag", True)
 
 
             Else
@@ -537,8 +535,8 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                CreateDirectory((dave) & "/Extracted Vags")
-                File.Copy("/test/snd_system_ok.vag", dave & "/Extracted Vags/snd_system_ok.vag", True)
+                CreateDirectory(desktop & "/Extracted Vags")
+                File.Copy("/test/snd_system_ok.vag", desktop & "/Extracted Vags/snd_system_ok.vag", True)
 
 
             Else
@@ -579,8 +577,8 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                CreateDirectory((dave) & "/Extracted Vags")
-                File.Copy("/test/snd_system_ng.vag", dave & "/Extracted Vags/snd_system_ng.vag", True)
+                CreateDirectory(desktop & "/Extracted Vags")
+                File.Copy("/test/snd_system_ng.vag", desktop & "/Extracted Vags/snd_system_ng.vag", True)
 
 
             Else
@@ -627,10 +625,10 @@ Public Class Form3
                 ' Close releases the previous run so the same Process object can be started again
                 ' for the next sound.
                 vpk.Close()
-                CreateDirectory((dave) & "/Extracted Vags")
+                CreateDirectory(desktop & "/Extracted Vags")
                 ' Any failure from here on skips the remaining sounds. Files already copied to the
                 ' desktop stay there.
-                File.Copy("/test/snd_cursor.vag", dave & "/Extracted Vags/snd_cursor.vag", True)
+                File.Copy("/test/snd_cursor.vag", desktop & "/Extracted Vags/snd_cursor.vag", True)
 
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
@@ -644,7 +642,7 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                File.Copy("/test/snd_decide.vag", dave & "/Extracted Vags/snd_decide.vag", True)
+                File.Copy("/test/snd_decide.vag", desktop & "/Extracted Vags/snd_decide.vag", True)
 
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
@@ -658,7 +656,7 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                File.Copy("/test/snd_cancel.vag", dave & "/Extracted Vags/snd_cancel.vag", True)
+                File.Copy("/test/snd_cancel.vag", desktop & "/Extracted Vags/snd_cancel.vag", True)
 
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
@@ -672,7 +670,7 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                File.Copy("/test/snd_category_decide.vag", dave & "/Extracted Vags/snd_category_decide.vag", True)
+                File.Copy("/test/snd_category_decide.vag", desktop & "/Extracted Vags/snd_category_decide.vag", True)
 
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
@@ -686,7 +684,7 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                File.Copy("/test/snd_option.vag", dave & "/Extracted Vags/snd_option.vag", True)
+                File.Copy("/test/snd_option.vag", desktop & "/Extracted Vags/snd_option.vag", True)
 
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
@@ -700,7 +698,7 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                File.Copy("/test/snd_error.vag", dave & "/Extracted Vags/snd_error.vag", True)
+                File.Copy("/test/snd_error.vag", desktop & "/Extracted Vags/snd_error.vag", True)
 
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
@@ -714,7 +712,7 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                File.Copy("/test/snd_system_ok.vag", dave & "/Extracted Vags/snd_system_ok.vag", True)
+                File.Copy("/test/snd_system_ok.vag", desktop & "/Extracted Vags/snd_system_ok.vag", True)
 
                 vpk.StartInfo.UseShellExecute = False
                 vpk.StartInfo.CreateNoWindow = True
@@ -728,7 +726,7 @@ Public Class Form3
                     vpk.Kill()
                 End If
                 vpk.Close()
-                File.Copy("/test/snd_system_ng.vag", dave & "/Extracted Vags/snd_system_ng.vag", True)
+                File.Copy("/test/snd_system_ng.vag", desktop & "/Extracted Vags/snd_system_ng.vag", True)
 
 
             Else

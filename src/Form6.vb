@@ -8,7 +8,7 @@ Public Class Form6
     ''' <summary>
     ''' Desktop path, read once when the form is created.
     ''' </summary>
-    Dim dave As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
+    Dim desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
     ''' <summary>
     ''' Resolved against the current directory, which is the application folder only outside a
     ''' worker's ChDir window.
@@ -89,8 +89,6 @@ Public Class Form6
         Dim objstreamreader As BinaryReader
         Dim objstreamwriter As BinaryWriter
         Dim ofdfile As New OpenFileDialog
-        Dim dave As New Process
-        Dim davea As New Process
         ofdfile.InitialDirectory = "/"
         ofdfile.Filter = "Rco files (*.rco)|*rco"
         ofdfile.RestoreDirectory() = True
@@ -265,8 +263,8 @@ Public Class Form6
                 pr.Close()
                 ' Does nothing when the folder already exists. With overwrite True, a repeated run
                 ' replaces the WAV of the same name.
-                CreateDirectory(dave & "/Extracted Wavs")
-                System.IO.File.Copy("/test/1.wav", dave & "/Extracted Wavs/snd_cursor.wav", True)
+                CreateDirectory(desktop & "/Extracted Wavs")
+                System.IO.File.Copy("/test/1.wav", desktop & "/Extracted Wavs/snd_cursor.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
@@ -318,8 +316,8 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                CreateDirectory(dave & "/Extracted Wavs")
-                System.IO.File.Copy("/test/12.wav", dave & "/Extracted Wavs/snd_decide.wav", True)
+                CreateDirectory(desktop & "/Extracted Wavs")
+                System.IO.File.Copy("/test/12.wav", desktop & "/Extracted Wavs/snd_decide.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
@@ -369,8 +367,8 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                CreateDirectory(dave & "/Extracted Wavs")
-                System.IO.File.Copy("/test/123.wav", dave & "/Extracted Wavs/snd_cancel.wav", True)
+                CreateDirectory(desktop & "/Extracted Wavs")
+                System.IO.File.Copy("/test/123.wav", desktop & "/Extracted Wavs/snd_cancel.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
@@ -421,8 +419,8 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                CreateDirectory(dave & "/Extracted Wavs")
-                System.IO.File.Copy("/test/1234.wav", dave & "/Extracted Wavs/snd_category_decide.wav", True)
+                CreateDirectory(desktop & "/Extracted Wavs")
+                System.IO.File.Copy("/test/1234.wav", desktop & "/Extracted Wavs/snd_category_decide.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
@@ -473,8 +471,8 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                CreateDirectory(dave & "/Extracted Wavs")
-                System.IO.File.Copy("/test/12345.wav", dave & "/Extracted Wavs/snd_option.wav", True)
+                CreateDirectory(desktop & "/Extracted Wavs")
+                System.IO.File.Copy("/test/12345.wav", desktop & "/Extracted Wavs/snd_option.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
@@ -524,8 +522,8 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                CreateDirectory(dave & "/Extracted Wavs")
-                System.IO.File.Copy("/test/123456.wav", dave & "/Extracted Wavs/snd_error.wav", True)
+                CreateDirectory(desktop & "/Extracted Wavs")
+                System.IO.File.Copy("/test/123456.wav", desktop & "/Extracted Wavs/snd_error.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
@@ -575,8 +573,8 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                CreateDirectory(dave & "/Extracted Wavs")
-                System.IO.File.Copy("/test/1234567.wav", dave & "/Extracted Wavs/snd_system_ok.wav", True)
+                CreateDirectory(desktop & "/Extracted Wavs")
+                System.IO.File.Copy("/test/1234567.wav", desktop & "/Extracted Wavs/snd_system_ok.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
@@ -626,8 +624,8 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                CreateDirectory(dave & "/Extracted Wavs")
-                System.IO.File.Copy("/test/12345678.wav", dave & "/Extracted Wavs/snd_system_ng.wav", True)
+                CreateDirectory(desktop & "/Extracted Wavs")
+                System.IO.File.Copy("/test/12345678.wav", desktop & "/Extracted Wavs/snd_system_ng.wav", True)
 
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
@@ -682,8 +680,8 @@ Public Class Form6
                 pr.Close()
                 ' The output folder is created only here. The later copies in this method rely on
                 ' it.
-                CreateDirectory(dave & "/Extracted Wavs")
-                System.IO.File.Copy("/test/1.wav", dave & "/Extracted Wavs/snd_cursor.wav", True)
+                CreateDirectory(desktop & "/Extracted Wavs")
+                System.IO.File.Copy("/test/1.wav", desktop & "/Extracted Wavs/snd_cursor.wav", True)
                 ' pr is reused for every step, and FileName, Arguments, UseShellExecute and
                 ' CreateNoWindow are set again before each Start.
                 pr.StartInfo.UseShellExecute = False
@@ -713,7 +711,7 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                System.IO.File.Copy("/test/12.wav", dave & "/Extracted Wavs/snd_decide.wav", True)
+                System.IO.File.Copy("/test/12.wav", desktop & "/Extracted Wavs/snd_decide.wav", True)
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -740,7 +738,7 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                System.IO.File.Copy("/test/123.wav", dave & "/Extracted Wavs/snd_cancel.wav", True)
+                System.IO.File.Copy("/test/123.wav", desktop & "/Extracted Wavs/snd_cancel.wav", True)
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -767,7 +765,7 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                System.IO.File.Copy("/test/1234.wav", dave & "/Extracted Wavs/snd_category_decide.wav", True)
+                System.IO.File.Copy("/test/1234.wav", desktop & "/Extracted Wavs/snd_category_decide.wav", True)
 
 
                 pr.StartInfo.UseShellExecute = False
@@ -796,7 +794,7 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                System.IO.File.Copy("/test/12345.wav", dave & "/Extracted Wavs/snd_option.wav", True)
+                System.IO.File.Copy("/test/12345.wav", desktop & "/Extracted Wavs/snd_option.wav", True)
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -823,7 +821,7 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                System.IO.File.Copy("/test/123456.wav", dave & "/Extracted Wavs/snd_error.wav", True)
+                System.IO.File.Copy("/test/123456.wav", desktop & "/Extracted Wavs/snd_error.wav", True)
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
                 pr.StartInfo.FileName = "rcotool"
@@ -850,7 +848,7 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                System.IO.File.Copy("/test/1234567.wav", dave & "/Extracted Wavs/snd_system_ok.wav", True)
+                System.IO.File.Copy("/test/1234567.wav", desktop & "/Extracted Wavs/snd_system_ok.wav", True)
 
                 pr.StartInfo.UseShellExecute = False
                 pr.StartInfo.CreateNoWindow = True
@@ -878,7 +876,7 @@ Public Class Form6
                 pr.WaitForExit(100000)
                 If pr.HasExited = False Then pr.Kill()
                 pr.Close()
-                System.IO.File.Copy("/test/12345678.wav", dave & "/Extracted Wavs/snd_system_ng.wav", True)
+                System.IO.File.Copy("/test/12345678.wav", desktop & "/Extracted Wavs/snd_system_ng.wav", True)
             Else
                 MessageBox.Show("you need to browse to the system plugin you want to extract from")
             End If
