@@ -1,18 +1,13 @@
 Imports System.IO
 
 Public Class Form1
-    Dim dave As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
-    Dim sfile As String = Path.Combine(Path.GetTempPath, Path.GetRandomFileName)
-    Dim tfile As String = "files/csprco.txt"
     ''' <summary>
     ''' FileCompare also compares lengths, so this file must be exactly four bytes long for any
     ''' header test to match.
     ''' </summary>
     Dim check As String = "files/1234.txt"
-    Dim start As String = "files/sfile.bin"
-    Dim parta As String = ("files/parta.exe")
-    Dim partb As String = ("files/partb.exe")
-    Dim bytes As Byte() = New Byte(10) {}
+    Dim parta As String = "files/parta.exe"
+    Dim partb As String = "files/partb.exe"
 
 
     ''' <summary>
@@ -119,10 +114,10 @@ Public Class Form1
     End Sub
 
     Sub ProcessFile(ByVal fileName As String)
-        Dim opOne As String
-        opOne = IO.Path.GetExtension(fileName)
+        Dim extension As String
+        extension = IO.Path.GetExtension(fileName)
         ' The test ignores case, so ".VAG" also goes here; every other extension goes to the WAV branch.
-        If opOne.ToLower = ".vag" Then
+        If extension.ToLower = ".vag" Then
             CreateDirectory("/try")
             Dim Proc As New Process
             Try
@@ -144,7 +139,7 @@ Public Class Form1
                 ChDir("/try/")
                 Proc.StartInfo.UseShellExecute = False
                 Proc.StartInfo.CreateNoWindow = True
-                Proc.StartInfo.FileName = ("parta")
+                Proc.StartInfo.FileName = "parta"
                 Proc.StartInfo.Arguments = "1.vag"
                 Proc.Start()
                 Proc.WaitForExit(5000)
@@ -155,7 +150,7 @@ Public Class Form1
 
                 Proc.StartInfo.UseShellExecute = False
                 Proc.StartInfo.CreateNoWindow = True
-                Proc.StartInfo.FileName = ("partb")
+                Proc.StartInfo.FileName = "partb"
                 ' partb reads the 1.pcm left by parta, so parta must run first. Each gets a
                 ' timeout (5 s, then 100 s) and is killed if still running.
                 Proc.StartInfo.Arguments = "1.pcm -16 -s"
@@ -254,8 +249,8 @@ Public Class Form1
                         End If
                         part1.StartInfo.UseShellExecute = False
                         part1.StartInfo.CreateNoWindow = True
-                        part1.StartInfo.FileName = ("files/part1.exe")
-                        part1.StartInfo.Arguments = ("/try/1.wav")
+                        part1.StartInfo.FileName = "files/part1.exe"
+                        part1.StartInfo.Arguments = "/try/1.wav"
                         part1.Start()
                         part1.WaitForExit(1000)
                         If Not part1.HasExited Then
@@ -269,10 +264,10 @@ Public Class Form1
 
                         part2.StartInfo.UseShellExecute = False
                         part2.StartInfo.CreateNoWindow = True
-                        part2.StartInfo.FileName = ("files/part2.exe")
+                        part2.StartInfo.FileName = "files/part2.exe"
                         ' part2 runs on 1_L.WAV, then on 1.wav. Each step gets one second before
                         ' being killed.
-                        part2.StartInfo.Arguments = ("/try/1_L.WAV")
+                        part2.StartInfo.Arguments = "/try/1_L.WAV"
                         part2.Start()
                         part2.WaitForExit(1000)
                         If Not part2.HasExited Then
@@ -284,8 +279,8 @@ Public Class Form1
 
                         part2.StartInfo.UseShellExecute = False
                         part2.StartInfo.CreateNoWindow = True
-                        part2.StartInfo.FileName = ("files/part2.exe")
-                        part2.StartInfo.Arguments = ("/try/1.wav")
+                        part2.StartInfo.FileName = "files/part2.exe"
+                        part2.StartInfo.Arguments = "/try/1.wav"
                         part2.Start()
                         part2.WaitForExit(1000)
                         If Not part2.HasExited Then
@@ -323,10 +318,10 @@ Public Class Form1
 
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Try
-            Dim systeminfo As New ProcessStartInfo
-            systeminfo.UseShellExecute = True
-            systeminfo.FileName = "files/readme.htm"
-            Process.Start(systeminfo)
+            Dim readme As New ProcessStartInfo
+            readme.UseShellExecute = True
+            readme.FileName = "files/readme.htm"
+            Process.Start(readme)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)

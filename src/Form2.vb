@@ -367,7 +367,7 @@ Public Class Form2
         ' With UseShellExecute False, this relative name resolves against the current directory.
         ' That must be the application folder, which is why the ChDir below is undone afterwards.
         rcoprocess.StartInfo.FileName = "files/part1.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         ' Each tool gets at most 1000 ms and is killed if still running. The four runs together
         ' wait at most about 4 seconds.
@@ -387,7 +387,7 @@ Public Class Form2
         rcoprocess.StartInfo.FileName = "files/part2.exe"
         ' part2 runs on 1_L.WAV first and then on 1.wav. The copy below prefers 1_L.vag over
         ' 1.vag.
-        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
+        rcoprocess.StartInfo.Arguments = "/try/1_L.WAV"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -401,7 +401,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part2.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -447,7 +447,7 @@ Public Class Form2
             rcoprocess.StartInfo.FileName = "rcotool"
             ' rcotool reads snd_cursor.vag from the working directory and changes
             ' system_plugin.rco in place.
-            rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_cursor")
+            rcoprocess.StartInfo.Arguments = "-r system_plugin.rco snd_cursor"
             ' The rco is kept aside first, so that it can be put back if rcotool is cut off
             ' while it rewrites it.
             System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
@@ -675,7 +675,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part1.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -688,7 +688,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part2.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
+        rcoprocess.StartInfo.Arguments = "/try/1_L.WAV"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -702,7 +702,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part2.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -732,7 +732,7 @@ Public Class Form2
             rcoprocess.StartInfo.UseShellExecute = False
             rcoprocess.StartInfo.CreateNoWindow = True
             rcoprocess.StartInfo.FileName = "rcotool"
-            rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_decide")
+            rcoprocess.StartInfo.Arguments = "-r system_plugin.rco snd_decide"
             System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
             rcoprocess.Start()
             rcoprocess.WaitForExit(1000)
@@ -946,7 +946,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part1.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -959,7 +959,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part2.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
+        rcoprocess.StartInfo.Arguments = "/try/1_L.WAV"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -973,7 +973,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part2.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1003,7 +1003,7 @@ Public Class Form2
             rcoprocess.StartInfo.UseShellExecute = False
             rcoprocess.StartInfo.CreateNoWindow = True
             rcoprocess.StartInfo.FileName = "rcotool"
-            rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_cancel")
+            rcoprocess.StartInfo.Arguments = "-r system_plugin.rco snd_cancel"
             System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
             rcoprocess.Start()
             rcoprocess.WaitForExit(1000)
@@ -1218,7 +1218,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part1.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1231,7 +1231,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part2.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
+        rcoprocess.StartInfo.Arguments = "/try/1_L.WAV"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1245,7 +1245,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part2.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1276,7 +1276,7 @@ Public Class Form2
             rcoprocess.StartInfo.UseShellExecute = False
             rcoprocess.StartInfo.CreateNoWindow = True
             rcoprocess.StartInfo.FileName = "rcotool"
-            rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_category_decide")
+            rcoprocess.StartInfo.Arguments = "-r system_plugin.rco snd_category_decide"
             System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
             rcoprocess.Start()
             rcoprocess.WaitForExit(1000)
@@ -1489,7 +1489,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part1.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1502,7 +1502,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part2.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
+        rcoprocess.StartInfo.Arguments = "/try/1_L.WAV"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1516,7 +1516,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part2.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1546,7 +1546,7 @@ Public Class Form2
             rcoprocess.StartInfo.UseShellExecute = False
             rcoprocess.StartInfo.CreateNoWindow = True
             rcoprocess.StartInfo.FileName = "rcotool"
-            rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_option")
+            rcoprocess.StartInfo.Arguments = "-r system_plugin.rco snd_option"
             System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
             rcoprocess.Start()
             rcoprocess.WaitForExit(1000)
@@ -1759,7 +1759,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part1.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1772,7 +1772,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part2.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
+        rcoprocess.StartInfo.Arguments = "/try/1_L.WAV"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1786,7 +1786,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part2.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -1816,7 +1816,7 @@ Public Class Form2
             rcoprocess.StartInfo.UseShellExecute = False
             rcoprocess.StartInfo.CreateNoWindow = True
             rcoprocess.StartInfo.FileName = "rcotool"
-            rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_error")
+            rcoprocess.StartInfo.Arguments = "-r system_plugin.rco snd_error"
             System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
             rcoprocess.Start()
             rcoprocess.WaitForExit(1000)
@@ -2030,7 +2030,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part1.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -2043,7 +2043,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part2.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
+        rcoprocess.StartInfo.Arguments = "/try/1_L.WAV"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -2057,7 +2057,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part2.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -2087,7 +2087,7 @@ Public Class Form2
             rcoprocess.StartInfo.UseShellExecute = False
             rcoprocess.StartInfo.CreateNoWindow = True
             rcoprocess.StartInfo.FileName = "rcotool"
-            rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_system_ok")
+            rcoprocess.StartInfo.Arguments = "-r system_plugin.rco snd_system_ok"
             System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
             rcoprocess.Start()
             rcoprocess.WaitForExit(1000)
@@ -2301,7 +2301,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part1.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -2314,7 +2314,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part2.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1_L.WAV")
+        rcoprocess.StartInfo.Arguments = "/try/1_L.WAV"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -2328,7 +2328,7 @@ Public Class Form2
         rcoprocess.StartInfo.UseShellExecute = False
         rcoprocess.StartInfo.CreateNoWindow = True
         rcoprocess.StartInfo.FileName = "files/part2.exe"
-        rcoprocess.StartInfo.Arguments = ("/try/1.wav")
+        rcoprocess.StartInfo.Arguments = "/try/1.wav"
         rcoprocess.Start()
         rcoprocess.WaitForExit(1000)
         If Not rcoprocess.HasExited Then
@@ -2358,7 +2358,7 @@ Public Class Form2
             rcoprocess.StartInfo.UseShellExecute = False
             rcoprocess.StartInfo.CreateNoWindow = True
             rcoprocess.StartInfo.FileName = "rcotool"
-            rcoprocess.StartInfo.Arguments = ("-r system_plugin.rco snd_system_ng")
+            rcoprocess.StartInfo.Arguments = "-r system_plugin.rco snd_system_ng"
             System.IO.File.Copy("/try1/system_plugin.rco", "/try1/system_plugin.bak", True)
             rcoprocess.Start()
             rcoprocess.WaitForExit(1000)
