@@ -1,7 +1,6 @@
 Imports System.IO
 
 Public Class Form2
-    Dim dave As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
 
     ''' <summary>
     ''' The path is relative, so it resolves against the current directory. That is the application
@@ -14,7 +13,6 @@ Public Class Form2
     ''' so a later run with no radio button checked reuses that template instead of stopping.
     ''' </summary>
     Dim tfile As String
-    Private bytes(10) As Byte
 
     ''' <summary>
     ''' Returns True when both files have the same length and the same bytes. Any open error, such

@@ -5,18 +5,6 @@ Imports System.ComponentModel
 Imports System.Runtime.InteropServices
 Public Class Form3
     Dim desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) ' find the desktop folder
-    ''' <summary>
-    ''' Only a name in the temporary folder; no file is created for it.
-    ''' </summary>
-    Dim sfile As String = System.IO.Path.Combine(System.IO.Path.GetTempPath, System.IO.Path.GetRandomFileName)
-    Dim tfile As String = "files/csprco.txt"
-    Dim check As String = "files/1234.txt"
-    Dim start As String = "files/sfile.bin"
-
-    ''' <summary>
-    ''' In Visual Basic the bound is the last index, so this array holds 11 bytes, indexes 0 to 10.
-    ''' </summary>
-    Dim bytes As Byte() = New Byte(10) {}
 
     ''' <summary>
     ''' Returns True when both files hold the same bytes. Two different strings naming the same file

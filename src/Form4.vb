@@ -2,17 +2,11 @@ Imports System.IO
 
 Public Class Form4
     'set variables
-    Dim dave As String = System.Environment.GetFolderPath( _
-    System.Environment.SpecialFolder.Desktop)
-    Dim sfile As String = IO.Path.Combine(IO.Path.GetTempPath, IO.Path.GetRandomFileName)
-    Dim tfile As String = "files/csprco.txt"
     ''' <summary>
     ''' Reference bytes for the header tests in the sound buttons. The path is relative to the
     ''' current directory, which must be the application folder when those tests run.
     ''' </summary>
     Dim check As String = "files/1234.txt"
-    Dim start As String = "files/sfile.bin"
-    Dim bytes(10) As Byte
 
     'we need a function to compare files
     Private Function FileCompare(ByVal file1 As String, ByVal file2 As String) As Boolean
@@ -112,15 +106,13 @@ Public Class Form4
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         'on broswse button click 
         Dim ofd As New OpenFileDialog 'a new open file dailog
-        Dim execmd As New Process
-        Dim execmd2 As New Process
         ofd.InitialDirectory = "/" 'set the Initial Directory 
         ' The pattern "*rco" has no dot, so any name ending in rco is listed.
         ofd.Filter = "Rco files (*.rco)|*rco"
         ofd.RestoreDirectory = True
 
         ' Only c:\try1 is needed here; the sound buttons create c:\try themselves.
-        Dim Result As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try1")
 
         If ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then 'what to do after you done browse
             Try
@@ -144,16 +136,14 @@ Public Class Form4
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         'on broswse button click 
         Dim ofd As New OpenFileDialog 'a new open file dailog
-        Dim execmd As New Process
-        Dim execmd2 As New Process
         ofd.InitialDirectory = "/" 'set the Initial Directory 
         ofd.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         ofd.RestoreDirectory = True
 
         ' Both work folders are made before anything else. A folder that already exists is fine,
         ' because DirectoryInfo.Create leaves it as it is.
-        Dim Result As Boolean = CreateDirectory("/try")
-        Dim Result1 As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try")
+        CreateDirectory("/try1")
 
         ' Without the working copy from Browse there is nothing for rcotool to edit, so the file
         ' dialog is not shown at all.
@@ -313,14 +303,12 @@ Public Class Form4
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         'on broswse button click 
         Dim ofd As New OpenFileDialog 'a new open file dailog
-        Dim execmd As New Process
-        Dim execmd2 As New Process
         ofd.InitialDirectory = "/" 'set the Initial Directory 
         ofd.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         ofd.RestoreDirectory = True
 
-        Dim Result As Boolean = CreateDirectory("/try")
-        Dim Result1 As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try")
+        CreateDirectory("/try1")
 
         If Not (System.IO.File.Exists("/try1/system_plugin.rco")) Then
             MessageBox.Show("you didnt browse to you system_plugin.rco to edit")
@@ -446,14 +434,12 @@ Public Class Form4
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         'on broswse button click 
         Dim ofd As New OpenFileDialog 'a new open file dailog
-        Dim execmd As New Process
-        Dim execmd2 As New Process
         ofd.InitialDirectory = "/" 'set the Initial Directory 
         ofd.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         ofd.RestoreDirectory = True
 
-        Dim Result As Boolean = CreateDirectory("/try")
-        Dim Result1 As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try")
+        CreateDirectory("/try1")
 
         If Not (System.IO.File.Exists("/try1/system_plugin.rco")) Then
             MessageBox.Show("you didnt browse to you system_plugin.rco to edit")
@@ -576,14 +562,12 @@ Public Class Form4
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         'on broswse button click 
         Dim ofd As New OpenFileDialog 'a new open file dailog
-        Dim execmd As New Process
-        Dim execmd2 As New Process
         ofd.InitialDirectory = "/" 'set the Initial Directory 
         ofd.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         ofd.RestoreDirectory = True
 
-        Dim Result As Boolean = CreateDirectory("/try")
-        Dim Result1 As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try")
+        CreateDirectory("/try1")
 
         If Not (System.IO.File.Exists("/try1/system_plugin.rco")) Then
             MessageBox.Show("you didnt browse to you system_plugin.rco to edit")
@@ -706,14 +690,12 @@ Public Class Form4
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         'on broswse button click 
         Dim ofd As New OpenFileDialog 'a new open file dailog
-        Dim execmd As New Process
-        Dim execmd2 As New Process
         ofd.InitialDirectory = "/" 'set the Initial Directory 
         ofd.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         ofd.RestoreDirectory = True
 
-        Dim Result As Boolean = CreateDirectory("/try")
-        Dim Result1 As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try")
+        CreateDirectory("/try1")
 
         If Not (System.IO.File.Exists("/try1/system_plugin.rco")) Then
             MessageBox.Show("you didnt browse to you system_plugin.rco to edit")
@@ -837,14 +819,12 @@ Public Class Form4
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         'on broswse button click 
         Dim ofd As New OpenFileDialog 'a new open file dailog
-        Dim execmd As New Process
-        Dim execmd2 As New Process
         ofd.InitialDirectory = "/" 'set the Initial Directory 
         ofd.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         ofd.RestoreDirectory = True
 
-        Dim Result As Boolean = CreateDirectory("/try")
-        Dim Result1 As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try")
+        CreateDirectory("/try1")
 
         If Not (System.IO.File.Exists("/try1/system_plugin.rco")) Then
             MessageBox.Show("you didnt browse to you system_plugin.rco to edit")
@@ -967,14 +947,12 @@ Public Class Form4
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         'on broswse button click 
         Dim ofd As New OpenFileDialog 'a new open file dailog
-        Dim execmd As New Process
-        Dim execmd2 As New Process
         ofd.InitialDirectory = "/" 'set the Initial Directory 
         ofd.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         ofd.RestoreDirectory = True
 
-        Dim Result As Boolean = CreateDirectory("/try")
-        Dim Result1 As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try")
+        CreateDirectory("/try1")
 
         If Not (System.IO.File.Exists("/try1/system_plugin.rco")) Then
             MessageBox.Show("you didnt browse to you system_plugin.rco to edit")
@@ -1097,14 +1075,12 @@ Public Class Form4
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         'on broswse button click 
         Dim ofd As New OpenFileDialog 'a new open file dailog
-        Dim execmd As New Process
-        Dim execmd2 As New Process
         ofd.InitialDirectory = "/" 'set the Initial Directory 
         ofd.Filter = "Wav files (*.wav)|*wav|Vag files (*.vag)|*vag"
         ofd.RestoreDirectory = True
 
-        Dim Result As Boolean = CreateDirectory("/try")
-        Dim Result1 As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try")
+        CreateDirectory("/try1")
 
         If Not (System.IO.File.Exists("/try1/system_plugin.rco")) Then
             MessageBox.Show("you didnt browse to you system_plugin.rco to edit")
@@ -1346,7 +1322,7 @@ Public Class Form4
         execmd2.Close()
         ' c:\try1 is made again in case it was removed since the click. DirectoryInfo.Create
         ' leaves an existing folder alone.
-        Dim result As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try1")
         ' The two copies run in this order, so when both 1_L.vag and 1.vag exist, 1.vag overwrites
         ' the other and is the one inserted.
         If (System.IO.File.Exists("/try/1_L.vag")) Then
@@ -1449,7 +1425,7 @@ Public Class Form4
             System.IO.File.Delete("/try/1.vag")
         End If
         execmd2.Close()
-        Dim result As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try1")
         If (System.IO.File.Exists("/try/1_L.vag")) Then
             System.IO.File.Copy("/try/1_L.vag", "/try1/snd_decide.vag", True)
         End If
@@ -1534,7 +1510,7 @@ Public Class Form4
             System.IO.File.Delete("/try/1.vag")
         End If
         execmd2.Close()
-        Dim result As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try1")
         If (System.IO.File.Exists("/try/1_L.vag")) Then
             System.IO.File.Copy("/try/1_L.vag", "/try1/snd_cancel.vag", True)
         End If
@@ -1617,7 +1593,7 @@ Public Class Form4
             System.IO.File.Delete("/try/1.vag")
         End If
         execmd2.Close()
-        Dim result As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try1")
         If (System.IO.File.Exists("/try/1_L.vag")) Then
             System.IO.File.Copy("/try/1_L.vag", "/try1/snd_category_decide.vag", True)
         End If
@@ -1699,7 +1675,7 @@ Public Class Form4
             System.IO.File.Delete("/try/1.vag")
         End If
         execmd2.Close()
-        Dim result As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try1")
         If (System.IO.File.Exists("/try/1_L.vag")) Then
             System.IO.File.Copy("/try/1_L.vag", "/try1/snd_option.vag", True)
         End If
@@ -1779,7 +1755,7 @@ Public Class Form4
             System.IO.File.Delete("/try/1.vag")
         End If
         execmd2.Close()
-        Dim result As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try1")
         If (System.IO.File.Exists("/try/1_L.vag")) Then
             System.IO.File.Copy("/try/1_L.vag", "/try1/snd_error.vag", True)
         End If
@@ -1859,7 +1835,7 @@ Public Class Form4
             System.IO.File.Delete("/try/1.vag")
         End If
         execmd2.Close()
-        Dim result As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try1")
         If (System.IO.File.Exists("/try/1_L.vag")) Then
             System.IO.File.Copy("/try/1_L.vag", "/try1/snd_system_ok.vag", True)
         End If
@@ -1941,7 +1917,7 @@ Public Class Form4
             System.IO.File.Delete("/try/1.vag")
         End If
         execmd2.Close()
-        Dim result As Boolean = CreateDirectory("/try1")
+        CreateDirectory("/try1")
         If (System.IO.File.Exists("/try/1_L.vag")) Then
             System.IO.File.Copy("/try/1_L.vag", "/try1/snd_system_ng.vag", True)
         End If
