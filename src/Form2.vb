@@ -2408,13 +2408,13 @@ Public Class Form2
     ''' </summary>
     Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
 
-        Dim theDialog3 As SaveFileDialog = New SaveFileDialog()
+        Dim saveDialog As SaveFileDialog = New SaveFileDialog()
 
-        theDialog3.FileName = "system_plugin"
-        theDialog3.Filter = "RCO files (*.rco)|*.rco"
-        theDialog3.RestoreDirectory = True
+        saveDialog.FileName = "system_plugin"
+        saveDialog.Filter = "RCO files (*.rco)|*.rco"
+        saveDialog.RestoreDirectory = True
 
-        If theDialog3.ShowDialog() = DialogResult.OK Then 'bring up save menu
+        If saveDialog.ShowDialog() = DialogResult.OK Then 'bring up save menu
             Try '           'save file
                 ' The file exists only after at least one sound write since c:\try1 was last
                 ' removed.
@@ -2422,7 +2422,7 @@ Public Class Form2
 
                     ' Overwrite is on, so saving over an earlier export replaces it without an
                     ' error.
-                    System.IO.File.Copy("/try1/system_plugin.rco", theDialog3.FileName, True)
+                    System.IO.File.Copy("/try1/system_plugin.rco", saveDialog.FileName, True)
 
                 Else
 

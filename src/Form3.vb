@@ -1,8 +1,5 @@
-Imports System.Diagnostics.Process
 Imports System.IO
-Imports System.Diagnostics.FileVersionInfo
 Imports System.ComponentModel
-Imports System.Runtime.InteropServices
 Public Class Form3
     Dim desktop As String = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) ' find the desktop folder
 
